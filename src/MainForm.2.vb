@@ -158,7 +158,7 @@ Partial Public Class MainForm
         Application.DoEvents()
         Dim myOpenFileDialog As New OpenFileDialog()
         ' The dialog starts in the shared datalog folder rather than in My Documents.
-        myOpenFileDialog.InitialDirectory = MainForm.DatalogFileLocation
+        myOpenFileDialog.InitialDirectory = Me.DatalogFileLocation
         myOpenFileDialog.Filter = "CSV (MS-DOS) (*.csv)|*.csv|All Files (*.*)|*.*"
 
         If myOpenFileDialog.ShowDialog(Me) = DialogResult.OK Then

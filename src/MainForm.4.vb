@@ -19,7 +19,7 @@ Partial Public Class MainForm
 
         Select Case OperatingMode
 
-            Case Operating_Mode.Meter
+            Case Operating_Mode.Normal
 
                 ' Output order follows the input order, not the enum order. For example, input
                 ' {Watt, Vrms} gives "Watt" then "Vrms". Passing the same index twice makes
@@ -56,10 +56,10 @@ Partial Public Class MainForm
                     If _Index = MeasurementIndex_Meter.Arng Then Items.Add("Arng", MeasurementIndex_Meter.Arng)
                 Next
 
-            ' Pulse, Snap and Trend each accept only the members listed in their own Case. The
+            ' Integrator, Inrush and Standby each accept only the members listed in their own Case. The
             ' same label in two modes is matched through different enums, so keep each list in
             ' step with its own enum.
-            Case Operating_Mode.Pulse
+            Case Operating_Mode.Integrator
 
                 For Each _Index In _MeasurementIndices
                     If _Index = MeasurementIndex_Pulse.Vrms Then Items.Add("Vrms", MeasurementIndex_Pulse.Vrms)
@@ -78,7 +78,7 @@ Partial Public Class MainForm
                     If _Index = MeasurementIndex_Pulse.Arng Then Items.Add("Arng", MeasurementIndex_Pulse.Arng)
                 Next
 
-            Case Operating_Mode.Scope
+            Case Operating_Mode.Ballast
 
                 For Each _Index In _MeasurementIndices
                     If _Index = MeasurementIndex_Scope.Vrms Then Items.Add("Vrms", MeasurementIndex_Scope.Vrms)
@@ -104,7 +104,7 @@ Partial Public Class MainForm
                     If _Index = MeasurementIndex_Scope.Arng Then Items.Add("Arng", MeasurementIndex_Scope.Arng)
                 Next
 
-            Case Operating_Mode.Snap
+            Case Operating_Mode.Inrush
 
                 For Each _Index In _MeasurementIndices
                     If _Index = MeasurementIndex_Snap.Vrms Then Items.Add("Vrms", MeasurementIndex_Snap.Vrms)
@@ -117,7 +117,7 @@ Partial Public Class MainForm
                     If _Index = MeasurementIndex_Snap.Arng Then Items.Add("Arng", MeasurementIndex_Snap.Arng)
                 Next
 
-            Case Operating_Mode.Trend
+            Case Operating_Mode.Standby
 
                 For Each _Index In _MeasurementIndices
                     If _Index = MeasurementIndex_Trend.Vrms Then Items.Add("Vrms", MeasurementIndex_Trend.Vrms)

@@ -548,6 +548,115 @@ Partial Public Class MainForm
         ExternalShunt = 1
     End Enum
 
+    ''' <summary>
+    ''' Positions in this mode's measurement check list, in the order IndicesToItems lists them.
+    ''' </summary>
+    Public Enum MeasurementIndex_Meter As Integer
+        Vrms = 0
+        Arms = 1
+        Watt = 2
+        VA = 3
+        VAr = 4
+        Freq = 5
+        PF = 6
+        VpkPlus = 7
+        VpkMinus = 8
+        ApkPlus = 9
+        ApkMinus = 10
+        Vdc = 11
+        Adc = 12
+        Vcf = 13
+        Acf = 14
+        Vthd = 15
+        Athd = 16
+        Z = 17
+        R = 18
+        X = 19
+        VHarm = 20
+        AHarm = 21
+        Vrng = 22
+        Arng = 23
+    End Enum
+
+    ''' <summary>
+    ''' Positions in this mode's measurement check list, in the order IndicesToItems lists them.
+    ''' </summary>
+    Public Enum MeasurementIndex_Pulse As Integer
+        Vrms = 0
+        Arms = 1
+        Watt = 2
+        VA = 3
+        VAr = 4
+        Freq = 5
+        PF = 6
+        Hrs = 7
+        Whr = 8
+        VAhr = 9
+        VArhr = 10
+        Ahr = 11
+        Vrng = 12
+        Arng = 13
+    End Enum
+
+    ''' <summary>
+    ''' Positions in this mode's measurement check list, in the order IndicesToItems lists them.
+    ''' </summary>
+    Public Enum MeasurementIndex_Scope As Integer
+        Vrms = 0
+        Arms = 1
+        Watt = 2
+        VA = 3
+        VAr = 4
+        Freq = 5
+        PF = 6
+        VpkPlus = 7
+        VpkMinus = 8
+        ApkPlus = 9
+        ApkMinus = 10
+        Vdc = 11
+        Adc = 12
+        Vcf = 13
+        Acf = 14
+        Vthd = 15
+        Athd = 16
+        VHarm = 17
+        AHarm = 18
+        Vrng = 19
+        Arng = 20
+    End Enum
+
+    ''' <summary>
+    ''' Positions in this mode's measurement check list, in the order IndicesToItems lists them.
+    ''' </summary>
+    Public Enum MeasurementIndex_Snap As Integer
+        Vrms = 0
+        Freq = 1
+        VpkPlus = 2
+        VpkMinus = 3
+        ApkPlus = 4
+        ApkMinus = 5
+        Vrng = 6
+        Arng = 7
+    End Enum
+
+    ''' <summary>
+    ''' Positions in this mode's measurement check list, in the order IndicesToItems lists them.
+    ''' </summary>
+    Public Enum MeasurementIndex_Trend As Integer
+        Vrms = 0
+        Arms = 1
+        Watt = 2
+        VA = 3
+        VAr = 4
+        Freq = 5
+        PF = 6
+        Vcf = 7
+        Vthd = 8
+        VHarm = 9
+        Vrng = 10
+        Arng = 11
+    End Enum
+
 End Class
 
 ''' <summary>

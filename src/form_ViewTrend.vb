@@ -525,7 +525,7 @@ Public Class form_ViewTrend
 
             While (1)
                 Select Case MainForm.OperatingMode
-                    Case MainForm.Operating_Mode.PowerMonitor
+                    Case MainForm.Operating_Mode.Normal
                         GetTrendData(MainForm.DataCollection, MainForm.TrendMeasurementItems)
 
                     Case MainForm.Operating_Mode.Ballast

@@ -55,7 +55,7 @@ Public Class panel_InputWizard_OperatingMode
         Select Case MainForm.OperatingMode
 
             'case continuous changed to normal
-            Case MainForm.Operating_Mode.Continuous
+            Case MainForm.Operating_Mode.Normal
                 ' Continuous has no button, so it shows and saves as Normal.
                 RadioBtn_Normal.Checked = True
             Case MainForm.Operating_Mode.Normal

@@ -34,7 +34,7 @@ Public Class panel_ParameterWizard_Harmonics
                     End Select
                 End If
 
-            Case MainForm.Language.Chinese
+            Case MainForm.Language.ChineseSimplified
                 If RadioBtn_Volts_Harm.Checked = True Then
                     GroupBox_Harms.Text = "电压谐波设置"
                     NumUpDown_MaxHarm.Value = form_ParameterWizard.VltsHarmRange

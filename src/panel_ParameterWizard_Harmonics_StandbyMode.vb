@@ -45,7 +45,7 @@ Public Class panel_ParameterWizard_Harmonics_StandbyMode
 
                 End If
 
-            Case MainForm.Language.Chinese
+            Case MainForm.Language.ChineseSimplified
 
                 If RadioBtn_Volts_Harm.Checked = True Then
 
