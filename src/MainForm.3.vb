@@ -194,6 +194,7 @@ Partial Public Class MainForm
     Public Sub DatalogProcess(ByVal _datalog_in_processing As Boolean)
         Select Case _datalog_in_processing
             Case True
+                StampClock()
                 DatalogFileName = getFileName(Today, Time, PM1000plusInfo.SerialNumber)
                 CreateDirectory(DatalogFileLocation)
                 ' This is plain concatenation, so DatalogFileLocation must already end with a path
@@ -223,6 +224,7 @@ Partial Public Class MainForm
             Dim __data As Data
             If NewDatalogDataAvailable = True Then
                 If DataCollection.Count <> 0 Then
+                    StampClock()
                     ' A row is the quoted time followed by a Type, Value, Element triple for each
                     ' item.
                     File.AppendAllText(DatalogFileFullPath, """" & Time.Replace("-", ":") & """")

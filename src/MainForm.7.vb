@@ -461,6 +461,7 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub ExportResults(ByVal filepath As String)
         '------------------------------------------------------
+        StampClock()
         sw = File.CreateText(filepath)
 
         sw.WriteLine("""" & PM1000plusInfo.Name & """" & "," & """" & PM1000plusInfo.SerialNumber & """" & "," & """" & PM1000plusInfo.Firmware & """")

@@ -102,16 +102,16 @@ Partial Public Class MainForm
     ''' <summary>
     ''' The serial settings are kept as text, and nothing here checks that they parse as numbers.
     ''' </summary>
-    Public BaudRate As String
-    Public DataBits As String
-    Public FlowControl As NationalInstruments.VisaNS.FlowControlTypes
-    Public ParityBit As NationalInstruments.VisaNS.Parity
-    Public StopBits As NationalInstruments.VisaNS.StopBitType
-    Public BallastModeFrequency As Integer
-    Public StandbyModeTimeWindow As Integer
+    Public BaudRate As String = "9600"
+    Public DataBits As String = "8"
+    Public FlowControl As NationalInstruments.VisaNS.FlowControlTypes = FlowControlTypes.None
+    Public ParityBit As NationalInstruments.VisaNS.Parity = Parity.None
+    Public StopBits As NationalInstruments.VisaNS.StopBitType = StopBitType.One
+    Public BallastModeFrequency As Integer = 50
+    Public StandbyModeTimeWindow As Integer = 10
     Public FrequencySource As Frequency_Source
-    Public VoltageScaling As Double
-    Public CurrentScaling As Double
+    Public VoltageScaling As Double = 1
+    Public CurrentScaling As Double = 1
     Public CurrentInput As ShuntMode
     ''' <summary>
     ''' WithEvents lets Handles clauses receive this wizard's events. Assigning a new instance moves
@@ -123,8 +123,8 @@ Partial Public Class MainForm
     Private WithEvents myform_DataLogSetup As form_DataLogSetup
     Private myform_Registration As form_Registration
     Public ChildFormActivatied As Form
-    Public DatalogTimeSlice As Integer
-    Public DatalogFileLocation As String
+    Public DatalogTimeSlice As Integer = 5
+    Public DatalogFileLocation As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments & IO.Path.DirectorySeparatorChar
     Public DatalogFileName As String
     Public DatalogFileFullPath As String
     ''' <summary>

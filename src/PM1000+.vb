@@ -37,7 +37,7 @@ Partial Public Class MainForm
     Friend WithEvents HarmonicBarchartToolStripButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents TrendToolStripButton As System.Windows.Forms.ToolStripButton
 
-    Private Sub ToolStripButton_IntegratorReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton_IntegratorReset.Click
+    Private Sub ToolStripButton_IntegratorReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton_IntegratorReset.Click, ResetIntegratorToolStripMenuItem.Click
 
 
         Dim myCmd As String = Nothing
