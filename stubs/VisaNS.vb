@@ -46,7 +46,9 @@ Namespace NationalInstruments.VisaNS
 
         Public Function Open(ByVal resourceName As String) As Session
             If Not SimulatedAnalyzer.Instance.ResourceNames.Contains(resourceName) Then
-                Throw New VisaException("VI_ERROR_RSRC_NFOUND: insufficient location information or the requested device or resource is not present in the system (" & resourceName & ")")
+                Dim problem As String = SimulatedAnalyzer.Instance.SignalProblem
+                Throw New VisaException("VI_ERROR_RSRC_NFOUND: insufficient location information or the requested device or resource is not present in the system (" & resourceName & ")" &
+                                        If(problem Is Nothing, "", ": " & problem))
             End If
             If resourceName.ToUpper().StartsWith("ASRL") Then Return New SerialSession(resourceName)
             Return New MessageBasedSession(resourceName)
