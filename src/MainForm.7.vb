@@ -32,7 +32,7 @@ Partial Public Class MainForm
                     Dim str As String = mbSession.Query(comm)
 
                     str = InsertCommonEscapeSequences(str)
-                    str = str.TrimEnd("\n")
+                    If str.EndsWith("\n") Then str = str.Remove(str.Length - 2)
 
                     aryTypes = str.Split(",")
 
@@ -50,7 +50,7 @@ Partial Public Class MainForm
 
                     str = InsertCommonEscapeSequences(str)
 
-                    str = str.TrimEnd("\n")
+                    If str.EndsWith("\n") Then str = str.Remove(str.Length - 2)
 
                     aryValues = str.Split(",")
 
