@@ -1,0 +1,36 @@
+Imports System.Reflection
+
+Public Class ViewTests
+    Inherits ProgramTest
+
+    <Fact>
+    Public Sub ResultsViewListsThePolledResults()
+        SelectOnAnalyzer("Vrms", "Watt", "V-Harm")
+        RunAndPoll()
+        Using View As New form_ViewResults
+            View.Show()
+            Pump(1200)
+            Dim Rows = View.ListView_Measurement.Items.Cast(Of ListViewItem)
+            Assert.Equal({"Vrms", "Watt"}, Rows.Select(Function(r) r.Text))
+            Assert.Equal("100.499", Rows.First().SubItems(1).Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub HarmonicBarchartFollowsThePolledHarmonicsAndUnchecksOnClose()
+        SelectOnAnalyzer("V-Harm", "A-Harm")
+        Main.HarmonicBarchartToolStripMenuItem.Checked = True
+        RunAndPoll()
+        Dim View As New form_ViewHarmonicBarchart
+        View.Show()
+        Pump(1200)
+        Dim Volts As Double() = GetType(form_ViewHarmonicBarchart).GetField("VoltsMag", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(View)
+        Dim Amps As Double() = GetType(form_ViewHarmonicBarchart).GetField("AmpsMag", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(View)
+        Assert.Equal(100, Volts(1), 3)
+        Assert.Equal(10, Volts(3), 3)
+        Assert.Equal(0.5, Amps(3), 3)
+        Assert.False(MainForm.NewHarmGraphicDataAvailable)
+        View.Close()
+        Assert.False(Main.HarmonicBarchartToolStripMenuItem.Checked)
+    End Sub
+End Class
