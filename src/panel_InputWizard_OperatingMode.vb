@@ -19,13 +19,14 @@ Public Class panel_InputWizard_OperatingMode
         If RadioBtn_Ballast.Checked = True Then
             'refresh panel
             Panel_InputWizardOption.Controls.Clear()
+            Panel_InputWizardOption.Controls.Add(New panel_BallastMode)
             form_InputWizard.OperatingMode = MainForm.Operating_Mode.Ballast
         End If
     End Sub
     Private Sub RadioBtn_Standby_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioBtn_Standby.CheckedChanged
         If RadioBtn_Standby.Checked = True Then
             Panel_InputWizardOption.Controls.Clear()
-            ' Standby alone gets an option panel, built new each time after the old one is
+            ' Standby and Ballast get an option panel, built new each time after the old one is
             ' cleared.
             Panel_InputWizardOption.Controls.Add(New panel_StandbyMode)
             form_InputWizard.OperatingMode = MainForm.Operating_Mode.Standby
