@@ -10,7 +10,7 @@ Public Class form_InputWizard
     Public Shared OperatingMode As MainForm.Operating_Mode, BallastModeFrequency As Integer, StandbyModeTimeWindow As Integer, FrequencySource As MainForm.Frequency_Source, CurrentInput As MainForm.ShuntMode, AutoZero As Boolean, Blanking As Boolean
 
     Public Sub New()
-        Text = If(MainForm.ChosenLanguage = MainForm.Language.ChineseSimplified, "输入设置向导", "Input Wizard")
+        Text = If(MainForm.ChosenLanguage = MainForm.Language.ChineseSimplified, "输入向导", "Input Wizard")
         ' Start from MainForm's settings; the pages' handlers fire only on a change.
         OperatingMode = MainForm.OperatingMode
         BallastModeFrequency = MainForm.BallastModeFrequency
@@ -23,6 +23,8 @@ Public Class form_InputWizard
         panel_InputWizard_OtherSettings.CurrentScaling = 0
         Pages.Add(New panel_InputWizard_OperatingMode)
         Pages.Add(New panel_InputWizard_OtherSettings)
+        ' A mode button that gets the focus checks itself, so the focus starts on Next.
+        ActiveControl = btn_Next
     End Sub
 
     ''' <summary>
