@@ -33,4 +33,19 @@ Public Class ViewTests
         View.Close()
         Assert.False(Main.HarmonicBarchartToolStripMenuItem.Checked)
     End Sub
+
+    <Fact>
+    Public Sub TrendViewDrawsTheNormalModeTrendItems()
+        SelectOnAnalyzer("Vrms", "Arms", "Watt")
+        MainForm.TrendMeasurementItems = New Collection From {"Vrms", "Watt"}
+        Main.RunStatusChanged()
+        Using View As New form_ViewTrend
+            View.Show()
+            View.btn_Graph.PerformClick()
+            Pump(2500)
+            View.btn_Graph.PerformClick()
+            Assert.Equal(100.499, CDbl(CType(form_ViewTrend.Trend1HistoryDataCollection(1), Data).Value), 2)
+            Assert.Equal(205, CDbl(CType(form_ViewTrend.Trend2HistoryDataCollection(1), Data).Value), 0)
+        End Using
+    End Sub
 End Class
