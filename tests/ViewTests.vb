@@ -48,4 +48,19 @@ Public Class ViewTests
             Assert.Equal(205, CDbl(CType(form_ViewTrend.Trend2HistoryDataCollection(1), Data).Value), 0)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub HarmonicTableListsTheSelectedOrders()
+        MainForm.VltsHarmRange = 9
+        MainForm.VltsHarmSequence = MainForm.Harmonic_Sequence.Odd_Only
+        SelectOnAnalyzer("V-Harm")
+        RunAndPoll()
+        Using View As New form_ViewHarmonicTable
+            View.Show()
+            Pump(1200)
+            Dim Rows = View.ListView_Harmonics.Items.Cast(Of ListViewItem)
+            Assert.Equal({"1", "3", "5", "7", "9"}, Rows.Select(Function(r) r.Text))
+            Assert.Equal("10", Rows(1).SubItems(1).Text)
+        End Using
+    End Sub
 End Class
