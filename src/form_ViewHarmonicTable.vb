@@ -200,7 +200,7 @@ Public Class form_ViewHarmonicTable
                                 ListSubRowB.Text = H1.VmagElement.ToString
                                 ListSubRowC.Text = Format(Double.Parse(H1.Vphase), "##0.###")
                                 ListSubRowD.Text = H1.VphaseElement.ToString
-                            ElseIf Not IsNumeric(H1.Vmag) Then
+                            ElseIf H1.Vmag <> Nothing Then
                                 ListSubRowA.Text = H1.Vmag
                                 ListSubRowB.Text = H1.VmagElement.ToString
                                 ListSubRowC.Text = H1.Vphase

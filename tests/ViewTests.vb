@@ -50,17 +50,20 @@ Public Class ViewTests
     End Sub
 
     <Fact>
-    Public Sub HarmonicTableListsTheSelectedOrders()
+    Public Sub HarmonicTableListsTheOrdersOfBothChannels()
         MainForm.VltsHarmRange = 9
         MainForm.VltsHarmSequence = MainForm.Harmonic_Sequence.Odd_Only
-        SelectOnAnalyzer("V-Harm")
+        MainForm.AmpsHarmRange = 4
+        SelectOnAnalyzer("V-Harm", "A-Harm")
         RunAndPoll()
         Using View As New form_ViewHarmonicTable
             View.Show()
             Pump(1200)
             Dim Rows = View.ListView_Harmonics.Items.Cast(Of ListViewItem)
-            Assert.Equal({"1", "3", "5", "7", "9"}, Rows.Select(Function(r) r.Text))
-            Assert.Equal("10", Rows(1).SubItems(1).Text)
+            Assert.Equal({1, 2, 3, 4, 5, 7, 9}, Rows.Select(Function(r) CInt(r.Text)).OrderBy(Function(n) n))
+            Assert.Equal("10", View.ListView_Harmonics.Items("3").SubItems(1).Text)
+            Assert.Equal("500", View.ListView_Harmonics.Items("3").SubItems(5).Text)
+            Assert.Equal("", View.ListView_Harmonics.Items("2").SubItems(1).Text)
         End Using
     End Sub
 End Class
