@@ -156,4 +156,18 @@ Public Class MainFormTests
             Assert.Contains("TS0098765", Dialog.lbl_Info.Text)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub PrintSendsTheActiveViewsPictureToThePrintDocument()
+        Using View As New form_ViewResults
+            View.Show()
+            Pump(300)
+            Main.ChildFormActivatied = View
+            Dim Preview As New Drawing.Printing.PreviewPrintController
+            Main.myPrintDocument.PrintController = Preview
+            Main.PrintToolStripButton.PerformClick()
+            Dim Page As Bitmap = Preview.GetPreviewPageInfo().Single().Image
+            Assert.NotEqual(Color.White.ToArgb(), Page.GetPixel(Page.Width \ 2, Page.Height \ 2).ToArgb())
+        End Using
+    End Sub
 End Class
