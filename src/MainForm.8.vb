@@ -182,49 +182,40 @@ Partial Public Class MainForm
     End Function
 
     ''' <summary>
-    ''' The settings a setup file holds, by name, as they are read and written.
+    ''' The MainForm fields a setup file holds, by name, in the order they are written.
     ''' </summary>
-    Private Function SetupValues() As Dictionary(Of String, Object)
-        Return New Dictionary(Of String, Object) From {
-            {"OperatingMode", OperatingMode}, {"BallastModeFrequency", BallastModeFrequency},
-            {"StandbyModeTimeWindow", StandbyModeTimeWindow}, {"FrequencySource", FrequencySource},
-            {"VoltageScaling", VoltageScaling}, {"CurrentScaling", CurrentScaling},
-            {"CurrentInput", CurrentInput}, {"AutoZero", AutoZero}, {"Blanking", Blanking},
-            {"VltsHarmRange", VltsHarmRange}, {"AmpsHarmRange", AmpsHarmRange},
-            {"VltsHarmSequence", VltsHarmSequence}, {"AmpsHarmSequence", AmpsHarmSequence},
-            {"VltsHarmRange_BallastMode", VltsHarmRange_BallastMode}, {"AmpsHarmRange_BallastMode", AmpsHarmRange_BallastMode},
-            {"VltsHarmSequence_BallastMode", VltsHarmSequence_BallastMode}, {"AmpsHarmSequence_BallastMode", AmpsHarmSequence_BallastMode},
-            {"VltsHarmRange_StandbyMode", VltsHarmRange_StandbyMode}, {"AmpsHarmRange_StandbyMode", AmpsHarmRange_StandbyMode},
-            {"VltsHarmSequence_StandbyMode", VltsHarmSequence_StandbyMode}, {"AmpsHarmSequence_StandbyMode", AmpsHarmSequence_StandbyMode},
-            {"MeasurementItems", MeasurementItems}, {"MeasurementItems_BallastMode", MeasurementItems_BallastMode},
-            {"MeasurementItems_InrushMode", MeasurementItems_InrushMode}, {"MeasurementItems_IntegratorMode", MeasurementItems_IntegratorMode},
-            {"MeasurementItems_StandbyMode", MeasurementItems_StandbyMode},
-            {"TrendMeasurementIndices", TrendMeasurementIndices}, {"TrendMeasurementItems", TrendMeasurementItems},
-            {"TrendMeasurementIndices_BallastMode", TrendMeasurementIndices_BallastMode}, {"TrendMeasurementItems_BallastMode", TrendMeasurementItems_BallastMode},
-            {"TrendMeasurementIndices_InrushMode", TrendMeasurementIndices_InrushMode}, {"TrendMeasurementItems_InrushMode", TrendMeasurementItems_InrushMode},
-            {"TrendMeasurementIndices_IntegratorMode", TrendMeasurementIndices_IntegratorMode}, {"TrendMeasurementItems_IntegratorMode", TrendMeasurementItems_IntegratorMode},
-            {"TrendMeasurementIndices_StandbyMode", TrendMeasurementIndices_StandbyMode}, {"TrendMeasurementItems_StandbyMode", TrendMeasurementItems_StandbyMode},
-            {"TrendDuration_Minute", TrendDuration_Minute}, {"TrendDuration_Second", TrendDuration_Second},
-            {"DatalogTimeSlice", DatalogTimeSlice}, {"DatalogFileLocation", DatalogFileLocation}}
-    End Function
+    Private Shared ReadOnly SetupFields As String() = {
+        "OperatingMode", "BallastModeFrequency", "StandbyModeTimeWindow", "FrequencySource",
+        "VoltageScaling", "CurrentScaling", "CurrentInput", "AutoZero", "Blanking",
+        "VltsHarmRange", "AmpsHarmRange", "VltsHarmSequence", "AmpsHarmSequence",
+        "VltsHarmRange_BallastMode", "AmpsHarmRange_BallastMode", "VltsHarmSequence_BallastMode", "AmpsHarmSequence_BallastMode",
+        "VltsHarmRange_StandbyMode", "AmpsHarmRange_StandbyMode", "VltsHarmSequence_StandbyMode", "AmpsHarmSequence_StandbyMode",
+        "MeasurementItems", "MeasurementItems_BallastMode", "MeasurementItems_InrushMode",
+        "MeasurementItems_IntegratorMode", "MeasurementItems_StandbyMode",
+        "TrendMeasurementIndices", "TrendMeasurementItems",
+        "TrendMeasurementIndices_BallastMode", "TrendMeasurementItems_BallastMode",
+        "TrendMeasurementIndices_InrushMode", "TrendMeasurementItems_InrushMode",
+        "TrendMeasurementIndices_IntegratorMode", "TrendMeasurementItems_IntegratorMode",
+        "TrendMeasurementIndices_StandbyMode", "TrendMeasurementItems_StandbyMode",
+        "TrendDuration_Minute", "TrendDuration_Second", "DatalogTimeSlice", "DatalogFileLocation"}
 
     ''' <summary>
-    ''' Writes what the wizards have set as Name=Value lines; a list is written comma-separated.
-    ''' Throws when nothing has been set up yet.
+    ''' Writes what the wizards have set as Name=Value lines; a list is written comma-separated,
+    ''' an enum as its number. Throws when nothing has been set up yet.
     ''' </summary>
     Public Sub SaveSetup(ByVal FileName As String)
         If OperatingMode = Operating_Mode.NotSet Then
             Throw New InvalidOperationException("PM1000+ hasn't been set up yet.")
         End If
         Dim Lines As New List(Of String)
-        For Each Setting In SetupValues()
-            Dim Value As Object = Setting.Value
+        For Each Name As String In SetupFields
+            Dim Value As Object = GetType(MainForm).GetField(Name).GetValue(Me)
             If TypeOf Value Is Collection Then
                 Value = String.Join(",", CType(Value, Collection).Cast(Of Object).Select(Function(o) CStr(o)))
             ElseIf TypeOf Value Is [Enum] Then
                 Value = CInt(Value)
             End If
-            Lines.Add(Setting.Key & "=" & Convert.ToString(Value, Globalization.CultureInfo.InvariantCulture))
+            Lines.Add(Name & "=" & Convert.ToString(Value, Globalization.CultureInfo.InvariantCulture))
         Next
         File.WriteAllLines(FileName, Lines)
     End Sub
@@ -235,11 +226,10 @@ Partial Public Class MainForm
     ''' is set.
     ''' </summary>
     Public Sub OpenSetup(ByVal FileName As String)
-        Dim Current As Dictionary(Of String, Object) = SetupValues()
         Dim Loaded As New Dictionary(Of String, String)
         For Each Line As String In File.ReadAllLines(FileName)
             Dim Pos As Integer = Line.IndexOf("=")
-            If Pos > 0 AndAlso Current.ContainsKey(Line.Substring(0, Pos)) Then
+            If Pos > 0 AndAlso SetupFields.Contains(Line.Substring(0, Pos)) Then
                 Loaded(Line.Substring(0, Pos)) = Line.Substring(Pos + 1)
             End If
         Next
@@ -248,42 +238,18 @@ Partial Public Class MainForm
         End If
 
         For Each Setting In Loaded
-            Dim Value As String = Setting.Value
-            If TypeOf Current(Setting.Key) Is Collection Then
-                Dim List As Collection = CType(Current(Setting.Key), Collection)
+            Dim Field As Reflection.FieldInfo = GetType(MainForm).GetField(Setting.Key)
+            If Field.FieldType Is GetType(Collection) Then
+                Dim List As Collection = CType(Field.GetValue(Me), Collection)
                 List.Clear()
-                For Each Item As String In Value.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
+                For Each Item As String In Setting.Value.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
                     List.Add(If(Setting.Key.StartsWith("TrendMeasurementIndices"), CObj(CInt(Item)), Item))
                 Next
-                Continue For
+            ElseIf Field.FieldType.IsEnum Then
+                Field.SetValue(Me, [Enum].ToObject(Field.FieldType, CInt(Setting.Value)))
+            Else
+                Field.SetValue(Me, Convert.ChangeType(Setting.Value, Field.FieldType, Globalization.CultureInfo.InvariantCulture))
             End If
-            Select Case Setting.Key
-                Case "OperatingMode" : OperatingMode = CInt(Value)
-                Case "BallastModeFrequency" : BallastModeFrequency = CInt(Value)
-                Case "StandbyModeTimeWindow" : StandbyModeTimeWindow = CInt(Value)
-                Case "FrequencySource" : FrequencySource = CInt(Value)
-                Case "VoltageScaling" : VoltageScaling = Double.Parse(Value, Globalization.CultureInfo.InvariantCulture)
-                Case "CurrentScaling" : CurrentScaling = Double.Parse(Value, Globalization.CultureInfo.InvariantCulture)
-                Case "CurrentInput" : CurrentInput = CInt(Value)
-                Case "AutoZero" : AutoZero = Boolean.Parse(Value)
-                Case "Blanking" : Blanking = Boolean.Parse(Value)
-                Case "VltsHarmRange" : VltsHarmRange = CInt(Value)
-                Case "AmpsHarmRange" : AmpsHarmRange = CInt(Value)
-                Case "VltsHarmSequence" : VltsHarmSequence = CInt(Value)
-                Case "AmpsHarmSequence" : AmpsHarmSequence = CInt(Value)
-                Case "VltsHarmRange_BallastMode" : VltsHarmRange_BallastMode = CInt(Value)
-                Case "AmpsHarmRange_BallastMode" : AmpsHarmRange_BallastMode = CInt(Value)
-                Case "VltsHarmSequence_BallastMode" : VltsHarmSequence_BallastMode = CInt(Value)
-                Case "AmpsHarmSequence_BallastMode" : AmpsHarmSequence_BallastMode = CInt(Value)
-                Case "VltsHarmRange_StandbyMode" : VltsHarmRange_StandbyMode = CInt(Value)
-                Case "AmpsHarmRange_StandbyMode" : AmpsHarmRange_StandbyMode = CInt(Value)
-                Case "VltsHarmSequence_StandbyMode" : VltsHarmSequence_StandbyMode = CInt(Value)
-                Case "AmpsHarmSequence_StandbyMode" : AmpsHarmSequence_StandbyMode = CInt(Value)
-                Case "TrendDuration_Minute" : TrendDuration_Minute = CInt(Value)
-                Case "TrendDuration_Second" : TrendDuration_Second = CInt(Value)
-                Case "DatalogTimeSlice" : DatalogTimeSlice = CInt(Value)
-                Case "DatalogFileLocation" : DatalogFileLocation = Value
-            End Select
         Next
 
         ' ItemsToIndices reads the current mode, so each mode's list is converted under its mode.
