@@ -89,20 +89,15 @@ Partial Public Class MainForm
     ''' </summary>
     Public Sub SendMeasurementSelection()
         If ResourceName = "" Then Exit Sub
-        Dim Items As Collection = MeasurementItems
+        Dim Lists() As Collection = ModeCollections()
+        Dim Items As Collection = If(Lists Is Nothing, MeasurementItems, Lists(1))
         Dim VltsRange As Integer = VltsHarmRange, AmpsRange As Integer = AmpsHarmRange
         Dim VltsSequence As Harmonic_Sequence = VltsHarmSequence, AmpsSequence As Harmonic_Sequence = AmpsHarmSequence
         Select Case OperatingMode
             Case Operating_Mode.Ballast
-                Items = MeasurementItems_BallastMode
                 VltsRange = VltsHarmRange_BallastMode : AmpsRange = AmpsHarmRange_BallastMode
                 VltsSequence = VltsHarmSequence_BallastMode : AmpsSequence = AmpsHarmSequence_BallastMode
-            Case Operating_Mode.Inrush
-                Items = MeasurementItems_InrushMode
-            Case Operating_Mode.Integrator
-                Items = MeasurementItems_IntegratorMode
             Case Operating_Mode.Standby
-                Items = MeasurementItems_StandbyMode
                 VltsRange = VltsHarmRange_StandbyMode : AmpsRange = AmpsHarmRange_StandbyMode
                 VltsSequence = VltsHarmSequence_StandbyMode : AmpsSequence = AmpsHarmSequence_StandbyMode
         End Select
@@ -119,6 +114,26 @@ Partial Public Class MainForm
             SendCommand(":SEL:" & Mnemonic(Item))
         Next
     End Sub
+
+    ''' <summary>
+    ''' MainForm's lists for the current operating mode: measurement indices, measurement items,
+    ''' trend indices and trend items, in that order; Nothing when no mode is set.
+    ''' </summary>
+    Friend Shared Function ModeCollections() As Collection()
+        Select Case OperatingMode
+            Case Operating_Mode.Normal
+                Return {MeasurementIndices, MeasurementItems, TrendMeasurementIndices, TrendMeasurementItems}
+            Case Operating_Mode.Ballast
+                Return {MeasurementIndices_BallastMode, MeasurementItems_BallastMode, TrendMeasurementIndices_BallastMode, TrendMeasurementItems_BallastMode}
+            Case Operating_Mode.Inrush
+                Return {MeasurementIndices_InrushMode, MeasurementItems_InrushMode, TrendMeasurementIndices_InrushMode, TrendMeasurementItems_InrushMode}
+            Case Operating_Mode.Integrator
+                Return {MeasurementIndices_IntegratorMode, MeasurementItems_IntegratorMode, TrendMeasurementIndices_IntegratorMode, TrendMeasurementItems_IntegratorMode}
+            Case Operating_Mode.Standby
+                Return {MeasurementIndices_StandbyMode, MeasurementItems_StandbyMode, TrendMeasurementIndices_StandbyMode, TrendMeasurementItems_StandbyMode}
+        End Select
+        Return Nothing
+    End Function
 
     ''' <summary>
     ''' The analyzer's mnemonic for a measurement item's label.
