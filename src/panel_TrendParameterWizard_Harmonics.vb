@@ -47,8 +47,8 @@ Public Class panel_TrendParameterWizard_Harmonics
                 End If
                 If RadioBtn_Amps_Harm.Checked Then
                     GroupBox_Harms.Text = "电流谐波设置"
-                    NumUpDown_MaxHarm.Value = form_TrendParameterWizard.AmpsHarmRange
-                    Select Case form_TrendParameterWizard.AmpsHarmSequence
+                    NumUpDown_MaxHarm.Value = form_ParameterWizard.AmpsHarmRange
+                    Select Case form_ParameterWizard.AmpsHarmSequence
                         Case MainForm.Harmonic_Sequence.Odd_and_Even
                             RadioBtn_Odd_Even.Checked = True
                         Case MainForm.Harmonic_Sequence.Odd_Only
@@ -72,8 +72,8 @@ Public Class panel_TrendParameterWizard_Harmonics
     ''' loads a stored value.
     ''' </summary>
     Private Sub NumericUpDown_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumUpDown_MaxHarm.ValueChanged
-        If RadioBtn_Volts_Harm.Checked Then form_TrendParameterWizard.VltsHarmRange = NumUpDown_MaxHarm.Value
-        If RadioBtn_Amps_Harm.Checked Then form_TrendParameterWizard.AmpsHarmRange = NumUpDown_MaxHarm.Value
+        If RadioBtn_Volts_Harm.Checked Then form_ParameterWizard.VltsHarmRange = NumUpDown_MaxHarm.Value
+        If RadioBtn_Amps_Harm.Checked Then form_ParameterWizard.AmpsHarmRange = NumUpDown_MaxHarm.Value
     End Sub
 
     ''' <summary>
@@ -83,18 +83,18 @@ Public Class panel_TrendParameterWizard_Harmonics
     Private Sub RadioBtn_Odd_Even_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioBtn_Odd_Even.CheckedChanged
         If RadioBtn_Odd_Even.Checked Then
             If RadioBtn_Volts_Harm.Checked Then
-                form_TrendParameterWizard.VltsHarmSequence = MainForm.Harmonic_Sequence.Odd_and_Even
+                form_ParameterWizard.VltsHarmSequence = MainForm.Harmonic_Sequence.Odd_and_Even
             End If
             If RadioBtn_Amps_Harm.Checked Then
-                form_TrendParameterWizard.AmpsHarmSequence = MainForm.Harmonic_Sequence.Odd_and_Even
+                form_ParameterWizard.AmpsHarmSequence = MainForm.Harmonic_Sequence.Odd_and_Even
             End If
         End If
         If RadioBtn_Odd_Only.Checked Then
             If RadioBtn_Volts_Harm.Checked Then
-                form_TrendParameterWizard.VltsHarmSequence = MainForm.Harmonic_Sequence.Odd_Only
+                form_ParameterWizard.VltsHarmSequence = MainForm.Harmonic_Sequence.Odd_Only
             End If
             If RadioBtn_Amps_Harm.Checked Then
-                form_TrendParameterWizard.AmpsHarmSequence = MainForm.Harmonic_Sequence.Odd_Only
+                form_ParameterWizard.AmpsHarmSequence = MainForm.Harmonic_Sequence.Odd_Only
             End If
         End If
     End Sub

@@ -89,9 +89,10 @@ Public Class WizardTests
     End Sub
 
     <Fact>
-    Public Sub TrendParameterWizardSetsTheTrendItemsAndDuration()
+    Public Sub TrendParameterWizardSetsTheTrendItemsDurationAndHarmonics()
         MainForm.OperatingMode = MainForm.Operating_Mode.Normal
-        MainForm.MeasurementItems = New Collection From {"Vrms", "Arms", "Watt"}
+        Main.ResourceName = Resource
+        MainForm.MeasurementItems = New Collection From {"Vrms", "Arms", "Watt", "V-Harm"}
         Using Wizard As New form_TrendParameterWizard
             Wizard.Show()
             Pump(200)
@@ -99,6 +100,7 @@ Public Class WizardTests
             List.SetItemChecked(0, True)
             List.SetItemChecked(2, True)
             Wizard.btn_Next.PerformClick()
+            Page(Of panel_TrendParameterWizard_Harmonics)(Wizard).NumUpDown_MaxHarm.Value = 3
             Wizard.btn_Next.PerformClick()
             Page(Of panel_TrendParameterWizard_SetDuration)(Wizard).NumericUpDown_Minute.Value = 1
             Wizard.btn_Finish.PerformClick()
@@ -106,5 +108,8 @@ Public Class WizardTests
         Assert.Equal({"Vrms", "Watt"}, MainForm.TrendMeasurementItems.Cast(Of String))
         Assert.Equal({0, 2}, MainForm.TrendMeasurementIndices.Cast(Of Integer))
         Assert.Equal(1, MainForm.TrendDuration_Minute)
+        Assert.Equal(3, MainForm.VltsHarmRange)
+        Assert.Equal({"VLT", "AMP", "WAT", "VHM"}, Analyzer.Selection)
+        Assert.Equal(3, Analyzer.VoltageHarmonics.MaxOrder)
     End Sub
 End Class
