@@ -403,7 +403,12 @@ Partial Public Class MainForm
 
         ' Disposing components and clearing Controls before InitializeComponent recreates every
         ' designer control. Any caption, Checked or Enabled state set at run time falls back to
-        ' the designer value for the new culture.
+        ' the designer value for the new culture. The view windows live in the MDI client that
+        ' Controls.Clear removes, so they are closed first; their Disposed handlers uncheck their
+        ' items and lower m_ChildFormNumber.
+        For Each Child As Form In MdiChildren
+            Child.Close()
+        Next
         If components IsNot Nothing Then components.Dispose()
         Controls.Clear()
 

@@ -138,9 +138,16 @@ Public Class MainFormTests
 
     <Fact>
     Public Sub ChineseRelabelsTheMenusAndRunStillToggles()
+        Main.ResultsToolStripMenuItem.PerformClick()
+        Pump(300)
         Main.ChineseSimplifiedToolStripMenuItem.PerformClick()
+        Pump(300)
+        Assert.False(Main.IsDisposed)
         Assert.Equal("运行", Main.RunToolStripMenuItem.Text)
         Assert.True(Main.ChineseSimplifiedToolStripMenuItem.Checked)
+        Assert.Empty(Main.MdiChildren)
+        Main.ResultsToolStripMenuItem.PerformClick()
+        Assert.Single(Main.MdiChildren)
         Main.RunStatusChanged()
         Assert.Equal("停止", Main.RunToolStripMenuItem.Text)
         Main.RunStatusChanged()
