@@ -1,7 +1,7 @@
 ' Simulated PM1000+ power analyzer behind the stand-in for NI-VISA's .NET API (VisaNS.vb).
 ' It keeps the analyzer's settings across sessions and computes every result from the signal file
 ' (pm1000plus-signal.txt, or the file named by PM1000PLUS_SIGNAL). The protocol it follows is
-' described in shared/instrument-protocol.md.
+' described by the comments in pm1000plus-signal.txt and the command handling in this file.
 Imports System.Globalization
 Imports System.IO
 Imports System.Runtime.CompilerServices
