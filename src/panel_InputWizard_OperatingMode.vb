@@ -55,10 +55,6 @@ Public Class panel_InputWizard_OperatingMode
         ' mode with no case checks nothing and leaves the wizard value unset.
         Select Case MainForm.OperatingMode
 
-            'case continuous changed to normal
-            Case MainForm.Operating_Mode.Normal
-                ' Continuous has no button, so it shows and saves as Normal.
-                RadioBtn_Normal.Checked = True
             Case MainForm.Operating_Mode.Normal
                 RadioBtn_Normal.Checked = True
             Case MainForm.Operating_Mode.Ballast
