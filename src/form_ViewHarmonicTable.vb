@@ -198,8 +198,8 @@ Public Class form_ViewHarmonicTable
                             If IsNumeric(H1.Vmag) Then
                                 ListSubRowA.Text = Format(Double.Parse(H1.Vmag), "##0.###")
                                 ListSubRowB.Text = H1.VmagElement.ToString
-                                ListSubRowC.Text = Format(Double.Parse(H1.Vphase), "##0.###")
-                                ListSubRowD.Text = H1.VphaseElement.ToString
+                                ListSubRowC.Text = If(IsNumeric(H1.Vphase), Format(Double.Parse(H1.Vphase), "##0.###"), H1.Vphase)
+                                ListSubRowD.Text = H1.VphaseElement
                             ElseIf H1.Vmag <> Nothing Then
                                 ListSubRowA.Text = H1.Vmag
                                 ListSubRowB.Text = H1.VmagElement.ToString
@@ -209,8 +209,8 @@ Public Class form_ViewHarmonicTable
                             If IsNumeric(H1.Amag) Then
                                 ListSubRowE.Text = Format(Double.Parse(H1.Amag), "##0.###")
                                 ListSubRowF.Text = H1.AmagElement.ToString
-                                ListSubRowG.Text = Format(Double.Parse(H1.Aphase), "##0.###")
-                                ListSubRowH.Text = H1.AphaseElement.ToString
+                                ListSubRowG.Text = If(IsNumeric(H1.Aphase), Format(Double.Parse(H1.Aphase), "##0.###"), H1.Aphase)
+                                ListSubRowH.Text = H1.AphaseElement
                             ElseIf Not IsNumeric(H1.Amag) Then
                                 ' A missing or empty current magnitude leaves all four current
                                 ' cells blank.

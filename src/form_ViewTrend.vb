@@ -519,8 +519,9 @@ Public Class form_ViewTrend
     ''' </summary>
     Private Sub DrawGraph()
 
-        ' Any exception inside the loop ends the thread without a message. This includes the
-        ' ThreadAbortException raised by Abort.
+        ' The ThreadAbortException raised by Abort ends the thread without a message. Any other
+        ' exception, such as a reading that is not a number, ends sampling too: the button goes
+        ' back to Start and the error is shown.
         Try
 
             While (1)
@@ -644,8 +645,13 @@ Public Class form_ViewTrend
 
             End While
 
+        Catch ex As Threading.ThreadAbortException
         Catch ex As Exception
-
+            Me.BeginInvoke(New MethodInvoker(Sub()
+                                                 m_GraphThread = Nothing
+                                                 btn_Graph.Text = "Start"
+                                                 MessageBox.Show(ex.Message, "DrawGraph Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                                             End Sub))
         End Try
 
     End Sub
@@ -1352,6 +1358,9 @@ Public Class form_ViewTrend
 
                         _tempData = MainForm.GetElement(_tempData)
 
+                        ' A maximum outside the three bands below, such as a history of zeros,
+                        ' puts the sample on the bottom line.
+                        data_pixel = 0
                         If Math.Abs(CDbl(_maxOfTrend.Value)) <= 1000 And Math.Abs(CDbl(_maxOfTrend.Value)) > 100 Then
 
                             ' Worked example with a full scale of 1000 and a height of 100: a
@@ -1365,9 +1374,7 @@ Public Class form_ViewTrend
                             data_pixel = Math.Abs(CDbl(_tempData.Value)) * (1000 ^ (end_range - start_range)) / 100 * height
                         ElseIf Math.Abs(CDbl(_maxOfTrend.Value)) <= 10 And Math.Abs(CDbl(_maxOfTrend.Value)) > 0 Then
 
-                            ' Full scale of 10 for a maximum in (0, 10]. A maximum of exactly 0
-                            ' matches none of the three bands, and data_pixel is not recalculated
-                            ' for that sample.
+                            ' Full scale of 10 for a maximum in (0, 10].
                             data_pixel = Math.Abs(CDbl(_tempData.Value)) * (1000 ^ (end_range - start_range)) / 10 * height
                         End If
 

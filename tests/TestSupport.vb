@@ -57,6 +57,22 @@ Public MustInherit Class ProgramTest
         Loop While Watch.ElapsedMilliseconds < milliseconds
     End Sub
 
+    ''' <summary>Pumps like Pump, closing each message box that opens meanwhile; returns their captions.</summary>
+    Protected Shared Function PumpClosingMessages(ByVal milliseconds As Integer) As List(Of String)
+        Dim Captions As New List(Of String)
+        Using Closer As New Windows.Forms.Timer With {.Interval = 100}
+            AddHandler Closer.Tick, Sub()
+                                        For Each Box As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                                            Captions.Add(Box.Text)
+                                            Box.Close()
+                                        Next
+                                    End Sub
+            Closer.Start()
+            Pump(milliseconds)
+        End Using
+        Return Captions
+    End Function
+
     ''' <summary>Connects MainForm to the simulated analyzer and selects these Normal-mode items there.</summary>
     Protected Sub SelectOnAnalyzer(ByVal ParamArray Items As String())
         MainForm.OperatingMode = MainForm.Operating_Mode.Normal

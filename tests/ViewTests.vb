@@ -46,6 +46,19 @@ Public Class ViewTests
             View.btn_Graph.PerformClick()
             Assert.Equal(100.499, CDbl(CType(form_ViewTrend.Trend1HistoryDataCollection(1), Data).Value), 2)
             Assert.Equal(205, CDbl(CType(form_ViewTrend.Trend2HistoryDataCollection(1), Data).Value), 0)
+
+            ' A history of zeros is a flat line on the bottom.
+            Dim Zeros As New Collection From {New Data With {.Type = "Arms", .Value = "0", .Element = "A"}, New Data With {.Type = "Arms", .Value = "0", .Element = "A"}}
+            Dim Pixels As Collection = GetType(form_ViewTrend).GetMethod("SetTrendHistoryDataValueCollection", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(View, {Zeros, 300, 100})
+            Assert.Equal({100, 100}, Pixels.Cast(Of Integer))
+
+            ' A reading that is no number stops sampling and says so.
+            Main.myTimer.Stop()
+            MainForm.DataCollection = New Collection From {New Data With {.Type = "Vrms", .Value = "---", .Element = "V"}}
+            MainForm.NewTrendDataAvailable = True
+            View.btn_Graph.PerformClick()
+            Assert.Equal({"DrawGraph Error"}, PumpClosingMessages(2000))
+            Assert.Equal("Start", View.btn_Graph.Text)
         End Using
     End Sub
 
@@ -64,6 +77,13 @@ Public Class ViewTests
             Assert.Equal("10", View.ListView_Harmonics.Items("3").SubItems(1).Text)
             Assert.Equal("500", View.ListView_Harmonics.Items("3").SubItems(5).Text)
             Assert.Equal("", View.ListView_Harmonics.Items("2").SubItems(1).Text)
+
+            ' A phase that is no number is shown as sent, and the table goes on.
+            Main.myTimer.Stop()
+            MainForm.DataCollection = New Collection From {New Data With {.Type = "V1m", .Value = "100", .Element = "V"}, New Data With {.Type = "V1p", .Value = "---", .Element = "°"}}
+            MainForm.NewHarmDataAvailable = True
+            Assert.Empty(PumpClosingMessages(1200))
+            Assert.Equal("---", View.ListView_Harmonics.Items("1").SubItems(3).Text)
         End Using
     End Sub
 End Class
