@@ -253,6 +253,9 @@ Partial Public Class MainForm
         Catch ex As Exception
             myDatalogTimer.Stop()
             DatalogInProcessing = False
+            ' Datalog stops: the menu and button go back to Start Datalog and the error is shown.
+            StartDatalogToolStripMenuItem.PerformClick()
+            MessageBox.Show(ex.Message, "myDatalogTimer_Tick Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub CreateDatalogFile(ByVal filepath As String)
@@ -362,6 +365,7 @@ Partial Public Class MainForm
             mbSession.Write(command)
             CloseSession()
         Catch ex As Exception
+            CloseSession()
             Throw ex
         End Try
     End Sub

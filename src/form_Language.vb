@@ -14,6 +14,8 @@ Public Class form_Language
             Case "English (English)"
                 ChosenLanguage = MainForm.Language.English
                 MainForm.ChosenLanguage = MainForm.Language.English
+                System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
+                System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US")
                 My.Settings.Language = "English"
                 Me.Close()
             Case "Great Britain"

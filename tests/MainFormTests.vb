@@ -1,4 +1,5 @@
 Imports System.Reflection
+Imports System.Threading
 
 Public Class MainFormTests
     Inherits ProgramTest
@@ -25,16 +26,36 @@ Public Class MainFormTests
     <Fact>
     Public Sub StartDatalogWritesADatedFileWithARowOfResults()
         SelectOnAnalyzer("Vrms", "Arms")
-        Main.DatalogFileLocation = Folder & Path.DirectorySeparatorChar
+        Dim LogFolder As String = Path.Combine(Folder, "log")
+        Main.DatalogFileLocation = LogFolder & Path.DirectorySeparatorChar
+        Main.DatalogTimeSlice = 1
         MainForm.PM1000plusInfo.SerialNumber = "TS0098765"
         RunAndPoll()
-        Main.DatalogInProcessing = True
-        Main.DatalogProcess(True)
+        Main.StartDatalogToolStripMenuItem.PerformClick()
         Dim Name As String = Path.GetFileName(Main.DatalogFileFullPath)
         Assert.Matches("^" & Date.Now.ToString("yyyy-MM-dd") & "-\d\d-\d\d-\d\d-98765\.csv$", Name)
         Dim Lines As String() = File.ReadAllLines(Main.DatalogFileFullPath)
         Assert.Equal("""Date: "",""" & Date.Now.ToString("yyyy-MM-dd") & """", Lines(1))
         Assert.Matches("^""\d\d:\d\d:\d\d"",""Vrms"",""100\.499"",""V"",""Arms"",", Lines.Last())
+
+        ' A row that can no longer be written stops the datalog and says so.
+        Directory.Delete(LogFolder, True)
+        Assert.Equal({"myDatalogTimer_Tick Error"}, PumpClosingMessages(2500))
+        Assert.Equal("&Start Datalog", Main.StartDatalogToolStripMenuItem.Text)
+        Assert.False(Main.myDatalogTimer.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub LanguageDialogSetsTheCultureOfTheChoice()
+        For Each Choice As String In {"简体中文 (Chinese Simplified)", "English (English)"}
+            Using Dialog As New form_Language
+                Dialog.Show()
+                Dialog.cmbLocale.SelectedItem = Choice
+            End Using
+        Next
+        Assert.Equal(MainForm.Language.English, MainForm.ChosenLanguage)
+        Assert.Equal("en-US", Thread.CurrentThread.CurrentUICulture.Name)
+        Assert.Equal("en-US", Thread.CurrentThread.CurrentCulture.Name)
     End Sub
 
     <Fact>
