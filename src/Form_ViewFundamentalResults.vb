@@ -1,4 +1,4 @@
-Public Class form_ViewFundamentalResults
+﻿Public Class form_ViewFundamentalResults
     Private VoltsFundamental As Data
     Private AmpsFundamental As Data
     Private WattsFundamental As Data
@@ -486,9 +486,10 @@ Public Class form_ViewFundamentalResults
 
         a1p = MainForm.RestoreElement(a1p)
         If IsNumeric(a1p.Value) = True And IsNumeric(v1p.Value) = True Then
-            ' Angles are in degrees and converted to radians by /180*π. Example: voltage angle 0°
-            ' and current angle 60° give cos 0 × cos 60 = 1 × 0.5 = 0.5.
-            LocalPFFundamental.Value = Math.Cos(CDbl(v1p.Value) / 180 * Math.PI) * Math.Cos(CDbl(a1p.Value) / 180 * Math.PI) 'cosphi = Korrelation
+            ' The power factor is the cosine of the angle between voltage and current. Angles are
+            ' in degrees and converted to radians by /180*π. Example: voltage angle 30° and
+            ' current angle -30° give cos 60 = 0.5.
+            LocalPFFundamental.Value = Math.Cos((CDbl(v1p.Value) - CDbl(a1p.Value)) / 180 * Math.PI) 'cosphi = Korrelation
         ElseIf IsNumeric(a1p.Value) = False Or IsNumeric(v1p.Value) = False Then
             LocalPFFundamental.Value = "---"
         End If

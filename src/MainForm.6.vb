@@ -14,10 +14,10 @@ Partial Public Class MainForm
         DEEP_COPY.Type = data.Type
         DEEP_COPY.Value = data.Value
         DEEP_COPY.Element = data.Element
-        ' This block runs for every Type, not just voltage types. Any Element containing a capital
-        ' V is scaled here and set to "V" before any Type-specific block runs. Later blocks then
-        ' test "V", not the original unit text.
-        If DEEP_COPY.Element.Contains("V") Then
+        ' This block runs for every Type, not just voltage types, but the apparent and reactive
+        ' power types, whose own blocks below scale their VA and VAr units. Any other Element
+        ' containing a capital V is scaled here and set to "V" before any Type-specific block runs.
+        If DEEP_COPY.Element.Contains("V") And Not (DEEP_COPY.Type = "VA" Or DEEP_COPY.Type = "VAr" Or DEEP_COPY.Type.EndsWith("fund")) Then
             ' A plain "V" reading is already in base units, so both Value and Element pass through
             ' untouched.
             If Not DEEP_COPY.Element = "V" Then

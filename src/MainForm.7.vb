@@ -56,6 +56,7 @@ Partial Public Class MainForm
 
                 Catch ex As Exception
                     'show detail error info
+                    CloseSession()
                     Throw ex
                 End Try
 
@@ -579,6 +580,7 @@ Partial Public Class MainForm
                             CloseSession()
                         Catch ex As Exception
                             'show detail error info
+                            CloseSession()
                             Throw ex
                         End Try
 
@@ -604,6 +606,7 @@ Partial Public Class MainForm
                             CloseSession()
                         Catch ex As Exception
                             'show detail error info
+                            CloseSession()
                             Throw ex
                         End Try
 
@@ -631,6 +634,7 @@ Partial Public Class MainForm
                             CloseSession()
                         Catch ex As Exception
                             'show detail error info
+                            CloseSession()
                             Throw ex
                         End Try
 
@@ -654,6 +658,7 @@ Partial Public Class MainForm
                             CloseSession()
                         Catch ex As Exception
                             'show detail error info
+                            CloseSession()
                             Throw ex
                         End Try
 

@@ -63,6 +63,7 @@ Partial Public Class MainForm
             mbSession.Write(myCmd)
             CloseSession()
         Catch ex As Exception
+            CloseSession()
             Throw ex
         End Try
 

@@ -11,8 +11,8 @@ Public Class panel_TrendParameterWizard_SetDuration
 
     Private Sub NumericUpDown_Minute_ValueChanged(sender As Object, e As System.EventArgs) Handles NumericUpDown_Minute.ValueChanged
         If NumericUpDown_Minute.Value = 0 Then
-            ' Setting the value fires the seconds handler, which raises the floor to 30.
-            NumericUpDown_Second.Value = 30
+            ' Raising the floor to 30 lifts a lower seconds value to 30 and keeps a higher one.
+            NumericUpDown_Second.Minimum = 30
         Else
             NumericUpDown_Second.Minimum = 0
         End If
@@ -20,7 +20,7 @@ Public Class panel_TrendParameterWizard_SetDuration
 
     Private Sub panel_TrendParameterWizard_SetDuration_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         NumericUpDown_Minute.Value = MainForm.TrendDuration_Minute
-        ' Runs after minutes so it overrides the forced 30; out-of-range values throw.
+        ' Runs after minutes so it overrides a value lifted to 30; out-of-range values throw.
         NumericUpDown_Second.Value = MainForm.TrendDuration_Second
     End Sub
 End Class
