@@ -1,4 +1,4 @@
-﻿Public Class form_ViewFundamentalResults
+Public Class form_ViewFundamentalResults
     Private VoltsFundamental As Data
     Private AmpsFundamental As Data
     Private WattsFundamental As Data
