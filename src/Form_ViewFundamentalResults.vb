@@ -122,10 +122,8 @@ Public Class form_ViewFundamentalResults
                         AddRow.UseItemStyleForSubItems = False
 
 
-                        ' This subitem goes in the Value column of the measurement, despite its
-                        ' name.
-                        Dim AddRowSubItemType As New ListViewItem.ListViewSubItem
-                        AddRowSubItemType.ForeColor = Color.White
+                        Dim AddRowSubItemValue As New ListViewItem.ListViewSubItem
+                        AddRowSubItemValue.ForeColor = Color.White
 
                         Dim AddRowSubItemElement As New ListViewItem.ListViewSubItem
                         AddRowSubItemElement.ForeColor = Color.Yellow
@@ -142,19 +140,17 @@ Public Class form_ViewFundamentalResults
                         ' path. If two entries share a type, the lookup returns the first row.
                         AddRow.Name = myData.Type.ToString
                         AddRow.Text = myData.Type.ToString
-
-                        AddRow.Text = myData.Type.ToString
                         ' IsNumeric and Double.Parse both use the current culture. "##0.###" gives
                         ' at most three decimals and at least one integer digit, e.g. 1234.56789
                         ' gives "1234.568" and 0.5 gives "0.5".
                         If IsNumeric(myData.Value) = True Then
-                            AddRowSubItemType.Text = Format(Double.Parse(myData.Value), "##0.###")
+                            AddRowSubItemValue.Text = Format(Double.Parse(myData.Value), "##0.###")
                         ElseIf IsNumeric(myData.Value) = False Then
-                            AddRowSubItemType.Text = myData.Value
+                            AddRowSubItemValue.Text = myData.Value
                         End If
                         AddRowSubItemElement.Text = myData.Element.ToString()
 
-                        AddRow.SubItems.Add(AddRowSubItemType)
+                        AddRow.SubItems.Add(AddRowSubItemValue)
                         AddRow.SubItems.Add(AddRowSubItemElement)
 
                         ' Second Column
@@ -408,12 +404,12 @@ Public Class form_ViewFundamentalResults
     ' Child Form activated
     Private Sub form_ViewFundamentalResults_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         ' MainForm is told which child window has focus. Deactivate clears it again.
-        MainForm.ChildFormActivatied = Me
+        MainForm.ChildFormActivated = Me
 
     End Sub
     ' no child form active
     Private Sub form_ViewFundamentalResults_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Deactivate
-        MainForm.ChildFormActivatied = Nothing
+        MainForm.ChildFormActivated = Nothing
     End Sub
 
     '-------------------------------------------------------------------------------

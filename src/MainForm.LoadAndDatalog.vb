@@ -221,23 +221,23 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub myDatalogTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles myDatalogTimer.Tick
         Try
-            Dim __data As Data
+            Dim DataItem As Data
             If NewDatalogDataAvailable = True Then
                 If DataCollection.Count <> 0 Then
                     StampClock()
                     ' A row is the quoted time followed by a Type, Value, Element triple for each
                     ' item.
                     File.AppendAllText(DatalogFileFullPath, """" & Time.Replace("-", ":") & """")
-                    For Each __data In DataCollection
+                    For Each DataItem In DataCollection
                         ' Values that are not numeric are logged as "---".
-                        If Not IsNumeric(__data.Value) Then
-                            File.AppendAllText(DatalogFileFullPath, ",""" & __data.Type & """,""" & "---" & """,""" & __data.Element & """")
-                        ElseIf IsNumeric(__data.Value) Then
+                        If Not IsNumeric(DataItem.Value) Then
+                            File.AppendAllText(DatalogFileFullPath, ",""" & DataItem.Type & """,""" & "---" & """,""" & DataItem.Element & """")
+                        ElseIf IsNumeric(DataItem.Value) Then
                             ' "##0.###" keeps at most three decimals, so 12.34567 becomes "12.346"
                             ' and 0.5 becomes "0.5". IsNumeric and Double.Parse both use the
                             ' current culture.
-                            __data.Value = Format(Double.Parse(__data.Value), "##0.###")
-                            File.AppendAllText(DatalogFileFullPath, ",""" & __data.Type & """,""" & __data.Value & """,""" & __data.Element & """")
+                            DataItem.Value = Format(Double.Parse(DataItem.Value), "##0.###")
+                            File.AppendAllText(DatalogFileFullPath, ",""" & DataItem.Type & """,""" & DataItem.Value & """,""" & DataItem.Element & """")
                         End If
                     Next
 
@@ -287,16 +287,16 @@ Partial Public Class MainForm
         ' The first data row is written straight away. Clearing the flag means the first tick
         ' writes nothing until new data arrives.
         Try
-            Dim __data As Data
+            Dim DataItem As Data
             If NewDatalogDataAvailable = True Then
                 If DataCollection.Count <> 0 Then
                     File.AppendAllText(DatalogFileFullPath, """" & Time.Replace("-", ":") & """")
-                    For Each __data In DataCollection
-                        If Not IsNumeric(__data.Value) Then
-                            File.AppendAllText(DatalogFileFullPath, ",""" & __data.Type & """,""" & "---" & """,""" & __data.Element & """")
-                        ElseIf IsNumeric(__data.Value) Then
-                            __data.Value = Format(Double.Parse(__data.Value), "##0.###")
-                            File.AppendAllText(DatalogFileFullPath, ",""" & __data.Type & """,""" & __data.Value & """,""" & __data.Element & """")
+                    For Each DataItem In DataCollection
+                        If Not IsNumeric(DataItem.Value) Then
+                            File.AppendAllText(DatalogFileFullPath, ",""" & DataItem.Type & """,""" & "---" & """,""" & DataItem.Element & """")
+                        ElseIf IsNumeric(DataItem.Value) Then
+                            DataItem.Value = Format(Double.Parse(DataItem.Value), "##0.###")
+                            File.AppendAllText(DatalogFileFullPath, ",""" & DataItem.Type & """,""" & DataItem.Value & """,""" & DataItem.Element & """")
                         End If
                     Next
                     sw = File.AppendText(DatalogFileFullPath)
@@ -337,10 +337,10 @@ Partial Public Class MainForm
     ''' </summary>
     Private Function GetLastFiveUUTSerialNo(ByVal uutserialno As String) As String
         Dim uutserialnofiveno As String = Nothing
-        Dim uutserialnolenght As Integer = 0
-        uutserialnolenght = uutserialno.Length
-        If uutserialnolenght >= 5 Then
-            uutserialnofiveno = uutserialno.Substring(uutserialnolenght - 5)
+        Dim uutserialnolength As Integer = 0
+        uutserialnolength = uutserialno.Length
+        If uutserialnolength >= 5 Then
+            uutserialnofiveno = uutserialno.Substring(uutserialnolength - 5)
         Else : uutserialnofiveno = "0000x"
         End If
         Return uutserialnofiveno

@@ -78,8 +78,8 @@ Partial Public Class MainForm
                     DataCollection.Add(myData)
                 Next
 
-                Dim NewDataAvailableEventArgs As Boolean = aryTypes.Length <> 0 And aryValues.Length <> 0
-                If NewDataAvailableEventArgs Then
+                Dim bNewData As Boolean = aryTypes.Length <> 0 And aryValues.Length <> 0
+                If bNewData Then
                     NewDataAvailable = True
 
                     NewDatalogDataAvailable = True
@@ -254,8 +254,8 @@ Partial Public Class MainForm
         System.Windows.Forms.Application.DoEvents()
 
         ' This prints only when a child window is active; otherwise the click does nothing.
-        If ChildFormActivatied IsNot Nothing Then
-            PrintFormStuff.PrintForm(ChildFormActivatied, True)
+        If ChildFormActivated IsNot Nothing Then
+            PrintFormStuff.PrintForm(ChildFormActivated, True)
         End If
     End Sub
 
@@ -264,8 +264,8 @@ Partial Public Class MainForm
         System.Windows.Forms.Application.DoEvents()
 
         ' With no active child, the bitmap captured last is the one sent to the printer.
-        If ChildFormActivatied IsNot Nothing Then
-            myPrintBitmap = PrintFormStuff.GetFormImage(ChildFormActivatied, True)
+        If ChildFormActivated IsNot Nothing Then
+            myPrintBitmap = PrintFormStuff.GetFormImage(ChildFormActivated, True)
         End If
 
         myPrintDialog.AllowSomePages = False

@@ -187,7 +187,7 @@ Partial Public Class MainForm
     End Function
 
 
-    Private Sub ExitToolsStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExitToolStripMenuItem.Click
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExitToolStripMenuItem.Click
         ' Open forms still get their closing events and may cancel them.
         Application.Exit()
     End Sub
@@ -199,8 +199,8 @@ Partial Public Class MainForm
         Application.DoEvents()
         ' With no active child window, nothing is copied and the clipboard keeps its previous
         ' contents.
-        If ChildFormActivatied IsNot Nothing Then
-            My.Computer.Clipboard.SetImage(PrintFormStuff.GetFormImage(ChildFormActivatied, True))
+        If ChildFormActivated IsNot Nothing Then
+            My.Computer.Clipboard.SetImage(PrintFormStuff.GetFormImage(ChildFormActivated, True))
         End If
 
     End Sub
@@ -221,7 +221,7 @@ Partial Public Class MainForm
     Private Sub CascadeToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CascadeToolStripMenuItem.Click
         LayoutMdi(MdiLayout.Cascade)
     End Sub
-    Private Sub TileVerticleToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TileVerticalToolStripMenuItem.Click
+    Private Sub TileVerticalToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TileVerticalToolStripMenuItem.Click
         LayoutMdi(MdiLayout.TileVertical)
     End Sub
     Private Sub TileHorizontalToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TileHorizontalToolStripMenuItem.Click

@@ -122,7 +122,7 @@ Partial Public Class MainForm
     Private WithEvents myform_ParameterWizard As form_ParameterWizard
     Private WithEvents myform_DataLogSetup As form_DataLogSetup
     Private myform_Registration As form_Registration
-    Public ChildFormActivatied As Form
+    Public ChildFormActivated As Form
     Public DatalogTimeSlice As Integer = 5
     Public DatalogFileLocation As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments & IO.Path.DirectorySeparatorChar
     Public DatalogFileName As String

@@ -4,7 +4,7 @@ Public Class form_DataLogSetup
     Dim DatalogFileLocation As String = Nothing
     Dim DatalogFileName As String = Nothing
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub form_DataLogSetup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         DatalogFileLocation = MainForm.DatalogFileLocation
         ' The control accepts only 1 to 100, so a stored interval outside that range throws here.

@@ -218,10 +218,10 @@ Public Class form_ViewHarmonicBarchart
 
     Private Sub form_ViewHarmonicBarchart_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         'tells main form this child form is the active one.
-        MainForm.ChildFormActivatied = Me
+        MainForm.ChildFormActivated = Me
     End Sub
 
     Private Sub form_ViewHarmonicBarchart_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Deactivate
-        MainForm.ChildFormActivatied = Nothing
+        MainForm.ChildFormActivated = Nothing
     End Sub
 End Class

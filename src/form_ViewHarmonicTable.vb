@@ -368,11 +368,11 @@ Public Class form_ViewHarmonicTable
     Private Sub form_ViewHarmonics_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
                                                                                        MyClass.Activated
         ' This marks this form as the active child. Deactivate clears it again.
-        MainForm.ChildFormActivatied = Me 'MAINFORM
+        MainForm.ChildFormActivated = Me 'MAINFORM
     End Sub
 
     Private Sub form_ViewHarmonics_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
                                                                                                MyClass.Deactivate
-        MainForm.ChildFormActivatied = Nothing 'MAINFORM
+        MainForm.ChildFormActivated = Nothing 'MAINFORM
     End Sub
 End Class

@@ -199,11 +199,11 @@ Public Class form_ViewResults
 
     Private Sub form_ViewResults_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         ' Lets MainForm know which child window is active; cleared again on Deactivate.
-        MainForm.ChildFormActivatied = Me
+        MainForm.ChildFormActivated = Me
     End Sub
 
     Private Sub form_ViewResults_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Deactivate
-        MainForm.ChildFormActivatied = Nothing
+        MainForm.ChildFormActivated = Nothing
     End Sub
     Delegate Sub ListviewHandleDelegate()
 

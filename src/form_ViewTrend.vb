@@ -54,7 +54,7 @@ Public Class form_ViewTrend
     ''' Pixels between vertical grid lines. This is also the period of DrawVerticalLineInt, which
     ''' scrolls the vertical grid.
     ''' </summary>
-    Private Const GRID_STEP_HORIZENTAL As Integer = 6
+    Private Const GRID_STEP_HORIZONTAL As Integer = 6
 
     Private Shared Y_MaxCollection As New Collection
     Private Shared Y_Max As Double
@@ -85,7 +85,6 @@ Public Class form_ViewTrend
     ''' </summary>
     Private Sub SetScale(ByVal gr As Graphics, ByVal gr_width As Integer, ByVal gr_height As Integer, ByVal left_x As Single, ByVal right_x As Single, ByVal top_y As Single, ByVal bottom_y As Single)
         gr.ResetTransform()
-        Dim cipRect = gr.ClipBounds
         gr.ScaleTransform(gr_width / (right_x - left_x), gr_height / (bottom_y - top_y))
         gr.TranslateTransform(-left_x, -top_y)
     End Sub
@@ -124,7 +123,7 @@ Public Class form_ViewTrend
                     trend1_gr.DrawLine(Pens.DarkGreen, 50, y, trend1_wid - 1, y)
                 Next y
 
-                For x As Integer = trend1_wid - 1 To 50 Step -GRID_STEP_HORIZENTAL
+                For x As Integer = trend1_wid - 1 To 50 Step -GRID_STEP_HORIZONTAL
                     trend1_gr.DrawLine(Pens.DarkGreen, x, 1, x, trend1_hgt)
                 Next x
 
@@ -163,7 +162,7 @@ Public Class form_ViewTrend
                     trend2_gr.DrawLine(Pens.DarkGreen, 50, y, trend2_wid - 1, y)
                 Next y
 
-                For x As Integer = trend2_wid - 1 To 50 Step -GRID_STEP_HORIZENTAL
+                For x As Integer = trend2_wid - 1 To 50 Step -GRID_STEP_HORIZONTAL
                     trend2_gr.DrawLine(Pens.DarkGreen, x, 1, x, trend2_hgt)
                 Next x
 
@@ -199,7 +198,7 @@ Public Class form_ViewTrend
                     trend3_gr.DrawLine(Pens.DarkGreen, 50, y, trend3_wid - 1, y)
                 Next y
 
-                For x As Integer = trend3_wid - 1 To 50 Step -GRID_STEP_HORIZENTAL
+                For x As Integer = trend3_wid - 1 To 50 Step -GRID_STEP_HORIZONTAL
                     trend3_gr.DrawLine(Pens.DarkGreen, x, 1, x, trend3_hgt)
                 Next x
 
@@ -235,7 +234,7 @@ Public Class form_ViewTrend
                     trend4_gr.DrawLine(Pens.DarkGreen, 50, y, trend4_wid - 1, y)
                 Next y
 
-                For x As Integer = trend4_wid - 1 To 50 Step -GRID_STEP_HORIZENTAL
+                For x As Integer = trend4_wid - 1 To 50 Step -GRID_STEP_HORIZONTAL
                     trend4_gr.DrawLine(Pens.DarkGreen, x, 1, x, trend4_hgt)
                 Next x
 
@@ -272,7 +271,7 @@ Public Class form_ViewTrend
                     trend5_gr.DrawLine(Pens.DarkGreen, 50, y, trend5_wid - 1, y)
                 Next y
 
-                For x As Integer = trend5_wid - 1 To 50 Step -GRID_STEP_HORIZENTAL
+                For x As Integer = trend5_wid - 1 To 50 Step -GRID_STEP_HORIZONTAL
                     trend5_gr.DrawLine(Pens.DarkGreen, x, 1, x, trend5_hgt)
                 Next x
 
@@ -344,7 +343,7 @@ Public Class form_ViewTrend
     ''' Draws empty placeholder graphs with fixed 100 / 50 / 0 labels before any data arrives. The
     ''' histories are not read here.
     ''' </summary>
-    Private Sub form_ViewHarmonicBarchart_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub form_ViewTrend_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'Trend 1 bitmap size
         Dim trend1_wid As Integer = PicBox_Trend1.ClientSize.Width
@@ -358,7 +357,7 @@ Public Class form_ViewTrend
             trend1_gr.DrawLine(Pens.DarkGreen, 50, y, trend1_wid - 1, y)
         Next y
 
-        For x As Integer = trend1_wid - 1 To 50 Step -GRID_STEP_HORIZENTAL
+        For x As Integer = trend1_wid - 1 To 50 Step -GRID_STEP_HORIZONTAL
             trend1_gr.DrawLine(Pens.DarkGreen, x, 1, x, trend1_hgt)
         Next x
 
@@ -385,7 +384,7 @@ Public Class form_ViewTrend
             trend2_gr.DrawLine(Pens.DarkGreen, 50, y, trend2_wid - 1, y)
         Next y
 
-        For x As Integer = trend2_wid - 1 To 50 Step -GRID_STEP_HORIZENTAL
+        For x As Integer = trend2_wid - 1 To 50 Step -GRID_STEP_HORIZONTAL
             trend2_gr.DrawLine(Pens.DarkGreen, x, 1, x, trend2_hgt)
         Next x
 
@@ -411,7 +410,7 @@ Public Class form_ViewTrend
             trend3_gr.DrawLine(Pens.DarkGreen, 50, y, trend3_wid - 1, y)
         Next y
 
-        For x As Integer = trend3_wid - 1 To 50 Step -GRID_STEP_HORIZENTAL
+        For x As Integer = trend3_wid - 1 To 50 Step -GRID_STEP_HORIZONTAL
             trend3_gr.DrawLine(Pens.DarkGreen, x, 1, x, trend3_hgt)
         Next x
 
@@ -435,7 +434,7 @@ Public Class form_ViewTrend
             trend4_gr.DrawLine(Pens.DarkGreen, 50, y, trend4_wid - 1, y)
         Next y
 
-        For x As Integer = trend4_wid - 1 To 50 Step -GRID_STEP_HORIZENTAL
+        For x As Integer = trend4_wid - 1 To 50 Step -GRID_STEP_HORIZONTAL
             trend4_gr.DrawLine(Pens.DarkGreen, x, 1, x, trend4_hgt)
         Next x
 
@@ -460,7 +459,7 @@ Public Class form_ViewTrend
             trend5_gr.DrawLine(Pens.DarkGreen, 50, y, trend5_wid - 1, y)
         Next y
 
-        For x As Integer = trend5_wid - 1 To 50 Step -GRID_STEP_HORIZENTAL
+        For x As Integer = trend5_wid - 1 To 50 Step -GRID_STEP_HORIZONTAL
             trend5_gr.DrawLine(Pens.DarkGreen, x, 1, x, trend5_hgt)
         Next x
 
@@ -478,7 +477,7 @@ Public Class form_ViewTrend
     ''' Left and Right move Harmonic_Currently_Selected within 1 to 50. Only boxes 1 to 4 are
     ''' refreshed.
     ''' </summary>
-    Private Sub form_ViewHarmonicBarchart_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
+    Private Sub form_ViewTrend_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
 
         If e.KeyValue = Keys.Left Then
             If Harmonic_Currently_Selected > 1 Then
@@ -500,14 +499,14 @@ Public Class form_ViewTrend
     End Sub
 
 
-    Private Sub form_ViewHarmonicBarchart_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    Private Sub form_ViewTrend_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         'tells main form this child form is the active one.
-        MainForm.ChildFormActivatied = Me
+        MainForm.ChildFormActivated = Me
     End Sub
 
-    Private Sub form_ViewHarmonicBarchart_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Deactivate
+    Private Sub form_ViewTrend_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Deactivate
         'if this child form get minized, automatically tell main form to stop refreshing this form
-        MainForm.ChildFormActivatied = Nothing
+        MainForm.ChildFormActivated = Nothing
     End Sub
 
     ''' <summary>
@@ -545,8 +544,7 @@ Public Class form_ViewTrend
 
                 ' Waits by polling the clock for 1000 ms instead of sleeping. The wait sets the
                 ' sampling rate, and the thread keeps running throughout it.
-                Dim moment As DateTime = Now
-                Dim future As DateTime = moment.AddMilliseconds(1000)
+                Dim future As DateTime = Now.AddMilliseconds(1000)
                 While (Now < future)
                 End While
 
@@ -736,12 +734,12 @@ Public Class form_ViewTrend
 
                     ' DrawVerticalLineInt steps 1, 2, 3, 4, 5, 0 and repeats, one step per sample.
                     ' It offsets the vertical grid lines from the right edge, so the grid scrolls
-                    ' left one pixel per sample along with the trace. Its period of 6 must match
-                    ' GRID_STEP_HORIZENTAL. Only PlotTrend1 advances it; PlotTrend2 to PlotTrend5
+                    ' left one pixel per sample along with the trace. Its period is
+                    ' GRID_STEP_HORIZONTAL. Only PlotTrend1 advances it; PlotTrend2 to PlotTrend5
                     ' only read it. Their grids therefore keep the same phase only while trend 1
                     ' is plotted first in each pass.
                     DrawVerticalLineInt += 1
-                    If DrawVerticalLineInt = 6 Then
+                    If DrawVerticalLineInt = GRID_STEP_HORIZONTAL Then
                         DrawVerticalLineInt = 0
                         DrawVerticalLine = False
                     ElseIf DrawVerticalLineInt = 1 Then
@@ -752,7 +750,7 @@ Public Class form_ViewTrend
 
                     ' With an offset of 0 the first line starts at x = width, one column past the
                     ' bitmap, so that pass shows one line fewer at the right edge.
-                    For x As Integer = trend1_wid - DrawVerticalLineInt To 50 Step -GRID_STEP_HORIZENTAL
+                    For x As Integer = trend1_wid - DrawVerticalLineInt To 50 Step -GRID_STEP_HORIZONTAL
                         trend1_gr.DrawLine(Pens.DarkGreen, x, 1, x, trend1_hgt)
                     Next x
 
@@ -842,7 +840,7 @@ Public Class form_ViewTrend
                     Dim trend2_gr As Graphics = Graphics.FromImage(trend2_bm)
                     trend2_gr.Clear(Color.Black)
 
-                    For x As Integer = trend2_wid - DrawVerticalLineInt To 50 Step -GRID_STEP_HORIZENTAL
+                    For x As Integer = trend2_wid - DrawVerticalLineInt To 50 Step -GRID_STEP_HORIZONTAL
                         trend2_gr.DrawLine(Pens.DarkGreen, x, 1, x, trend2_hgt)
                     Next x
 
@@ -908,7 +906,7 @@ Public Class form_ViewTrend
                     Dim trend3_gr As Graphics = Graphics.FromImage(trend3_bm)
                     trend3_gr.Clear(Color.Black)
 
-                    For x As Integer = trend3_wid - DrawVerticalLineInt To 50 Step -GRID_STEP_HORIZENTAL
+                    For x As Integer = trend3_wid - DrawVerticalLineInt To 50 Step -GRID_STEP_HORIZONTAL
                         trend3_gr.DrawLine(Pens.DarkGreen, x, 1, x, trend3_hgt)
                     Next x
 
@@ -973,7 +971,7 @@ Public Class form_ViewTrend
                     trend4_gr.Clear(Color.Black)
 
 
-                    For x As Integer = trend4_wid - DrawVerticalLineInt To 50 Step -GRID_STEP_HORIZENTAL
+                    For x As Integer = trend4_wid - DrawVerticalLineInt To 50 Step -GRID_STEP_HORIZONTAL
                         trend4_gr.DrawLine(Pens.DarkGreen, x, 1, x, trend4_hgt)
                     Next x
 
@@ -1042,7 +1040,7 @@ Public Class form_ViewTrend
                     trend5_gr.Clear(Color.Black)
 
 
-                    For x As Integer = trend5_wid - DrawVerticalLineInt To 50 Step -GRID_STEP_HORIZENTAL
+                    For x As Integer = trend5_wid - DrawVerticalLineInt To 50 Step -GRID_STEP_HORIZONTAL
                         trend5_gr.DrawLine(Pens.DarkGreen, x, 1, x, trend5_hgt)
                     Next x
 
@@ -1181,7 +1179,7 @@ Public Class form_ViewTrend
                         _trendHistoryDataCollection.Clear()
                         _trendHistoryDataCollection.Add(_data)
 
-                    ElseIf CType(_trendHistoryDataCollection.Item(1), Data).Type = _data.Type Then
+                    ElseIf compareData.Type = _data.Type Then
                         ' if the trend type is the same, insert new measurement value
                         _trendHistoryDataCollection.Add(_data, Before:=1)
 

@@ -62,7 +62,7 @@ Public Class panel_ParameterWizard_Harmonics_BallastMode
     ''' Checking the volts button raises CheckedChanged, which loads the stored volts settings into
     ''' the controls.
     ''' </summary>
-    Private Sub panel_ParameterWizard_Harmonics_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub panel_ParameterWizard_Harmonics_BallastMode_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Have to check one of the radio buttons for a proper initilization
         RadioBtn_Volts_Harm.Checked = True
     End Sub

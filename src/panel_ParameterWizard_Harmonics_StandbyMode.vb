@@ -85,7 +85,7 @@ Public Class panel_ParameterWizard_Harmonics_StandbyMode
     ''' Volts starts unchecked, so this raises its CheckedChanged and loads the volts settings
     ''' first.
     ''' </summary>
-    Private Sub panel_ParameterWizard_Harmonics_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub panel_ParameterWizard_Harmonics_StandbyMode_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         RadioBtn_Volts_Harm.Checked = True
     End Sub

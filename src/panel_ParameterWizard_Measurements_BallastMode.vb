@@ -24,7 +24,7 @@ Public Class panel_ParameterWizard_Measurements_BallastMode
     ''' Clears every box, then ticks only the positions saved in MainForm, so the page shows exactly
     ''' the earlier choice.
     ''' </summary>
-    Private Sub panel_ParameterWizard_Measurements_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub panel_ParameterWizard_Measurements_BallastMode_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         For k As Integer = 0 To (CheckedListBox_Measurements.Items.Count - 1)
 

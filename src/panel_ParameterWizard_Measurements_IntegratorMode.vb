@@ -24,7 +24,7 @@ Public Class panel_ParameterWizard_Measurements_IntegratorMode
     ''' Resets all boxes before restoring, so only positions held in
     ''' MainForm.MeasurementIndices_IntegratorMode end up ticked.
     ''' </summary>
-    Private Sub panel_ParameterWizard_Measurements_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub panel_ParameterWizard_Measurements_IntegratorMode_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         For k As Integer = 0 To (CheckedListBox_Measurements.Items.Count - 1)
 

@@ -16,7 +16,7 @@ Public Class panel_ParameterWizard_Measurements_StandbyMode
         Next
     End Sub
 
-    Private Sub panel_ParameterWizard_Measurements_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub panel_ParameterWizard_Measurements_StandbyMode_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim index As Integer = 0
 
         'Make sure the checkboxes are clear

@@ -63,7 +63,7 @@ Public Class panel_TrendParameterWizard_Harmonics
     ''' Neither radio is checked at design time, so this change fires the handler above and fills
     ''' the controls from the volts settings.
     ''' </summary>
-    Private Sub panel_ParameterWizard_Harmonics_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub panel_TrendParameterWizard_Harmonics_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         RadioBtn_Volts_Harm.Checked = True
     End Sub
 

@@ -6,7 +6,7 @@ Public Class panel_TrendParameterWizard_Measurements
         Next
     End Sub
 
-    Private Sub panel_ParameterWizard_Measurements_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub panel_TrendParameterWizard_Measurements_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Skipped items shift later indices, so list positions differ from positions in
         ' MeasurementItems.

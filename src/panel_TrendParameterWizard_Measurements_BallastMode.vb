@@ -12,7 +12,7 @@ Public Class panel_TrendParameterWizard_Measurements_BallastMode
     End Sub
 
 
-    Private Sub panel_ParameterWizard_Measurements_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub panel_TrendParameterWizard_Measurements_BallastMode_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim counter As Integer
 
         For Each meas As String In MainForm.MeasurementItems_BallastMode

@@ -149,7 +149,7 @@ Public Class MainFormTests
         Using View As New form_ViewResults
             View.Show()
             Pump(300)
-            Main.ChildFormActivatied = View
+            Main.ChildFormActivated = View
             Main.CopyWindowToolStripMenuItem.PerformClick()
             Dim Picture As Bitmap = PrintFormStuff.GetFormImage(View, True)
             Assert.Equal(View.Size, Picture.Size)
@@ -190,7 +190,7 @@ Public Class MainFormTests
         Using View As New form_ViewResults
             View.Show()
             Pump(300)
-            Main.ChildFormActivatied = View
+            Main.ChildFormActivated = View
             Dim Preview As New Drawing.Printing.PreviewPrintController
             Main.myPrintDocument.PrintController = Preview
             Main.PrintToolStripButton.PerformClick()
