@@ -3,8 +3,6 @@ Imports System.IO
 Imports System.Threading
 Imports NationalInstruments.VisaNS
 
-Imports PM1000__Software.Global_Variables
-Imports PM1000__Software.Common
 
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
@@ -18,10 +16,10 @@ Partial Public Class MainForm
 
         ToolsMenu.Enabled = True
 
-        ' Only languages 0 and 1 set a menu check and offer the quick start. Any other value skips
-        ' both.
+        ' Only English and ChineseSimplified set a menu check and offer the quick start. Any other
+        ' value skips both.
         Select Case MainForm.ChosenLanguage
-            Case 0
+            Case Language.English
                 EnglishToolStripMenuItem.Checked = True
                 ChineseSimplifiedToolStripMenuItem.Checked = False
                 If MessageBox.Show("Run quick start?", "PM1000+ Software", _
@@ -37,7 +35,7 @@ Partial Public Class MainForm
                     form_InputWizard.ShowDialog()
                     form_ParameterWizard.ShowDialog()
                 End If
-            Case 1
+            Case Language.ChineseSimplified
                 EnglishToolStripMenuItem.Checked = False
                 ChineseSimplifiedToolStripMenuItem.Checked = True
 
@@ -137,10 +135,10 @@ Partial Public Class MainForm
     Private Sub StartDatalogToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
             Handles StartDatalogToolStripMenuItem.Click, ToolStripButton_StartDatalog.Click
 
-        ' Language 0 is English and 1 is Chinese. Any other value leaves the state as it is, but
+        ' Any language other than English and ChineseSimplified leaves the state as it is, but
         ' DatalogProcess still runs with the current flag.
         Select Case MainForm.ChosenLanguage
-            Case 0
+            Case Language.English
                 ' The toggle is decided by the current menu text. That text must exactly match the
                 ' strings used for the chosen language, or nothing changes.
                 Select Case StartDatalogToolStripMenuItem.Text
@@ -158,7 +156,7 @@ Partial Public Class MainForm
                         ToolStripButton_StartDatalog.ToolTipText = "Start Datalog"
 
                 End Select
-            Case 1
+            Case Language.ChineseSimplified
                 Select Case StartDatalogToolStripMenuItem.Text
                     Case "开始保存数据"
                         StartDatalogToolStripMenuItem.Text = "结束保存数据"
@@ -318,18 +316,16 @@ Partial Public Class MainForm
     Private Sub CreateDirectory(ByVal dirpath As String)
         Try
             If Directory.Exists(dirpath) Then Exit Sub
-            Dim di As DirectoryInfo = Directory.CreateDirectory(dirpath)
+            Directory.CreateDirectory(dirpath)
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
     End Sub
     Private Function getFileName(ByVal _date As String, ByVal _time As String, ByVal uutserialno As String) As String
-        Dim logfilename As String = ""
         ' The name is Today, Time and the serial suffix joined by "-". Time goes in unchanged, so
         ' it must contain only characters Windows allows in a file name. The ":" form appears only
         ' inside the CSV.
-        logfilename = _date & "-" & _time & "-" & GetLastFiveUUTSerialNo(uutserialno) & ".csv"
-        Return logfilename
+        Return _date & "-" & _time & "-" & GetLastFiveUUTSerialNo(uutserialno) & ".csv"
     End Function
     ''' <summary>
     ''' Returns the last five characters of the serial number, e.g. "PM1234567" gives "34567".
@@ -337,8 +333,7 @@ Partial Public Class MainForm
     ''' </summary>
     Private Function GetLastFiveUUTSerialNo(ByVal uutserialno As String) As String
         Dim uutserialnofiveno As String = Nothing
-        Dim uutserialnolength As Integer = 0
-        uutserialnolength = uutserialno.Length
+        Dim uutserialnolength As Integer = uutserialno.Length
         If uutserialnolength >= 5 Then
             uutserialnofiveno = uutserialno.Substring(uutserialnolength - 5)
         Else : uutserialnofiveno = "0000x"

@@ -190,14 +190,12 @@ Partial Public Class MainForm
 
     Private Sub ResultsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ResultsToolStripMenuItem.Click
         '-------------------------------------------------------------------------------------------------------------------------------
-        Dim bNewOpenForm As Boolean = CBool(True)
-        ' bNewOpenForm is always True, so the two Case values cover both Checked states. Unchecked
-        ' closes the view opened last, and checked always creates a new one.
+        ' Unchecked closes the view opened last, and checked always creates a new one.
         Select Case Me.ResultsToolStripMenuItem.Checked
-            Case CBool(False)
+            Case False
                 Me.ResultsToolStripButton.Checked = False
                 myform_ViewResults.Close()
-            Case bNewOpenForm
+            Case True
                 Me.ResultsToolStripButton.Checked = True
                 '#######################################################################################################
                 myform_ViewResults = New form_ViewResults
@@ -212,12 +210,11 @@ Partial Public Class MainForm
 
     Private Sub FundamentalResultsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FundamentalResultsToolStripMenuItem.Click
         '-------------------------------------------------------------------------------------------------------------------------------
-        Dim bNewOpenForm As Boolean = CBool(True)
         Select Case Me.FundamentalResultsToolStripMenuItem.Checked
-            Case CBool(False)
+            Case False
                 Me.FundamentalResultsToolStripButton.Checked = False
                 myform_ViewFundamentalResults.Close()
-            Case bNewOpenForm
+            Case True
                 Me.FundamentalResultsToolStripButton.Checked = True
                 '#######################################################################################################
                 myform_ViewFundamentalResults = New form_ViewFundamentalResults
@@ -232,12 +229,11 @@ Partial Public Class MainForm
 
     Private Sub HarmonicsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HarmonicTableToolStripMenuItem.Click
         '-------------------------------------------------------------------------------------------------------------------------------
-        Dim bNewOpenForm As Boolean = CBool(True)
         Select Case Me.HarmonicTableToolStripMenuItem.Checked
-            Case CBool(False)
+            Case False
                 Me.HarmonicsTableToolStripButton.Checked = False
                 myform_ViewHarmonics.Close()
-            Case bNewOpenForm
+            Case True
                 Me.HarmonicsTableToolStripButton.Checked = True
                 '########################################################################################################
                 myform_ViewHarmonics = New form_ViewHarmonicTable
@@ -516,12 +512,11 @@ Partial Public Class MainForm
 
     Private Sub HarmonicBarchartToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HarmonicBarchartToolStripMenuItem.Click
         '--------------------------------------------------------------------------------------------------------------------------------------------------------
-        Dim bNewOpenForm As Boolean = CBool(True)
         Select Case Me.HarmonicBarchartToolStripMenuItem.Checked
-            Case CBool(False)
+            Case False
                 Me.HarmonicBarchartToolStripButton.Checked = False
                 myform_ViewHarmonicBarchart.Close()
-            Case bNewOpenForm
+            Case True
                 Me.HarmonicBarchartToolStripButton.Checked = True
                 '########################################################################################################
                 myform_ViewHarmonicBarchart = New form_ViewHarmonicBarchart
@@ -535,12 +530,11 @@ Partial Public Class MainForm
 
     Private Sub TrendToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrendToolStripMenuItem.Click
         '--------------------------------------------------------------------------------------------------------------------------
-        Dim bNewOpenForm As Boolean = CBool(True)
         Select Case Me.TrendToolStripMenuItem.Checked
-            Case CBool(False)
+            Case False
                 Me.TrendToolStripButton.Checked = False
                 myform_ViewTrend.Close()
-            Case bNewOpenForm
+            Case True
                 Me.TrendToolStripButton.Checked = True
                 '#############################################################################################################
                 myform_ViewTrend = New form_ViewTrend

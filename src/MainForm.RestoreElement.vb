@@ -7,10 +7,10 @@ Partial Public Class MainForm
     ''' Element must not be Nothing, because it is tested from the first block on. Type must not be
     ''' Nothing either, because it is tested with EndsWith further down.
     ''' </summary>
-    Public Function RestoreElement(ByVal data As PM1000__Software.Data) As PM1000__Software.Data
+    Public Function RestoreElement(ByVal data As Data) As Data
         ' Only Type, Value and Element are copied onto the new instance; every later step changes
         ' this copy alone.
-        Dim restoredData As PM1000__Software.Data = New PM1000__Software.Data
+        Dim restoredData As New Data
         restoredData.Type = data.Type
         restoredData.Value = data.Value
         restoredData.Element = data.Element

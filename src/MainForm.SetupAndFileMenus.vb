@@ -2,7 +2,6 @@ Imports NationalInstruments.VisaNS
 Imports Microsoft.VisualBasic
 Imports System.IO
 Imports System.Collections.ObjectModel
-Imports PM1000__Software.FormOption
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
@@ -162,9 +161,8 @@ Partial Public Class MainForm
         myOpenFileDialog.Filter = "CSV (MS-DOS) (*.csv)|*.csv|All Files (*.*)|*.*"
 
         If myOpenFileDialog.ShowDialog(Me) = DialogResult.OK Then
-            Dim DatalogFileName As String = myOpenFileDialog.FileName
             Try
-                OpenDocument(DatalogFileName)
+                OpenDocument(myOpenFileDialog.FileName)
             Catch Ex As Exception
                 MessageBox.Show(Ex.Message)
             End Try

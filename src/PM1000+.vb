@@ -87,13 +87,13 @@ Partial Public Class MainForm
     End Sub
 
 
-    Public Sub ChangeConnectStatus(ByVal connectstatus As String) Handles myform_CommunicationWizard.ConnectStatusChanged
+    Public Sub ChangeConnectStatus(ByVal status As String) Handles myform_CommunicationWizard.ConnectStatusChanged
 
-        ToolStripStatusLabel_ConnectState.Text = "Connection state: [" & connectstatus & "]"
+        ToolStripStatusLabel_ConnectState.Text = "Connection state: [" & status & "]"
 
         ' The comparison is exact and case-sensitive. Any other text, including "connected", shows
         ' the info icon.
-        If connectstatus = "Connected" Then
+        If status = "Connected" Then
 
             ToolStripStatusLabel_ConnectState.Image = My.Resources.status_ok
 

@@ -9,8 +9,7 @@ Public Class form_Language
     Private Sub cmbLocale_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbLocale.SelectedIndexChanged
         ' Matching is on the exact display text, so each Case must equal an item string in
         ' InitializeComponent character for character.
-        Dim str As String = CType(cmbLocale.SelectedItem, String)
-        Select Case str
+        Select Case CType(cmbLocale.SelectedItem, String)
             Case "English (English)"
                 ChosenLanguage = MainForm.Language.English
                 MainForm.ChosenLanguage = MainForm.Language.English

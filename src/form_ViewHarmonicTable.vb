@@ -193,8 +193,8 @@ Public Class form_ViewHarmonicTable
                             ListSubRowJ.ForeColor = Color.Yellow
                             ' The order number is the key that ContainsKey and Items.Item look up
                             ' when cells are updated.
-                            ListRow1.Name = H1.Order.ToString
-                            ListRow1.Text = H1.Order.ToString
+                            ListRow1.Name = H1.Order
+                            ListRow1.Text = H1.Order
                             If IsNumeric(H1.Vmag) Then
                                 ListSubRowA.Text = Format(Double.Parse(H1.Vmag), "##0.###")
                                 ListSubRowB.Text = H1.VmagElement.ToString
@@ -259,88 +259,88 @@ Public Class form_ViewHarmonicTable
 
                         Dim H1 As New HarmonicData
                         For Each H1 In HarmonicsDataCollection
-                            If ListView_Harmonics.Items.ContainsKey(H1.Order.ToString) Then
+                            If ListView_Harmonics.Items.ContainsKey(H1.Order) Then
                                 ' Only numeric values are written here. Non-numeric text reaches a
                                 ' cell only during a full rebuild.
                                 If Not H1.Vmag = Nothing Then
                                     If IsNumeric(H1.Vmag) Then
                                         ' Text is written only when it differs, so unchanged cells
                                         ' are not repainted every half second.
-                                        If Not ListView_Harmonics.Items.Item(H1.Order.ToString).SubItems(1).Text = _
+                                        If Not ListView_Harmonics.Items.Item(H1.Order).SubItems(1).Text = _
                                                Format(Double.Parse(H1.Vmag), "##0.###") Then
-                                            ListView_Harmonics.Items.Item(H1.Order.ToString).SubItems(1).Text = _
+                                            ListView_Harmonics.Items.Item(H1.Order).SubItems(1).Text = _
                                                  Format(Double.Parse(H1.Vmag), "##0.###")
                                         End If
                                     End If
                                 End If
                                 If Not H1.VmagElement = Nothing Then
-                                    If Not ListView_Harmonics.Items.Item(H1.Order.ToString).SubItems(2).Text = _
+                                    If Not ListView_Harmonics.Items.Item(H1.Order).SubItems(2).Text = _
                                            H1.VmagElement.ToString Then
-                                        ListView_Harmonics.Items.Item(H1.Order.ToString).SubItems(2).Text = _
+                                        ListView_Harmonics.Items.Item(H1.Order).SubItems(2).Text = _
                                              H1.VmagElement.ToString
                                     End If
                                 End If
                                 If Not H1.Vphase = Nothing Then
                                     If IsNumeric(H1.Vphase) Then
-                                        If Not ListView_Harmonics.Items.Item(H1.Order.ToString).SubItems(3).Text = _
+                                        If Not ListView_Harmonics.Items.Item(H1.Order).SubItems(3).Text = _
                                               Format(Double.Parse(H1.Vphase), "##0.###") Then
-                                            ListView_Harmonics.Items.Item(H1.Order.ToString).SubItems(3).Text = _
+                                            ListView_Harmonics.Items.Item(H1.Order).SubItems(3).Text = _
                                                Format(Double.Parse(H1.Vphase), "##0.###")
                                         End If
                                     End If
                                 End If
                                 If Not H1.VphaseElement = Nothing Then
-                                    If Not ListView_Harmonics.Items.Item(H1.Order.ToString).SubItems(4).Text = _
+                                    If Not ListView_Harmonics.Items.Item(H1.Order).SubItems(4).Text = _
                                            H1.VphaseElement.ToString Then
-                                        ListView_Harmonics.Items.Item(H1.Order.ToString).SubItems(4).Text = _
+                                        ListView_Harmonics.Items.Item(H1.Order).SubItems(4).Text = _
                                              H1.VphaseElement.ToString
                                     End If
                                 End If
                                 If Not H1.Amag = Nothing Then
                                     If IsNumeric(H1.Amag) Then
-                                        If Not ListView_Harmonics.Items.Item(H1.Order.ToString).SubItems(5).Text = _
+                                        If Not ListView_Harmonics.Items.Item(H1.Order).SubItems(5).Text = _
                                                Format(Double.Parse(H1.Amag), "##0.###") Then
-                                            ListView_Harmonics.Items.Item(H1.Order.ToString).SubItems(5).Text = _
+                                            ListView_Harmonics.Items.Item(H1.Order).SubItems(5).Text = _
                                                  Format(Double.Parse(H1.Amag), "##0.###")
                                         End If
                                     End If
                                 End If
                                 If Not H1.AmagElement = Nothing Then
-                                    If Not ListView_Harmonics.Items.Item(H1.Order.ToString).SubItems(6).Text = _
+                                    If Not ListView_Harmonics.Items.Item(H1.Order).SubItems(6).Text = _
                                            H1.AmagElement.ToString Then
-                                        ListView_Harmonics.Items.Item(H1.Order.ToString).SubItems(6).Text = _
+                                        ListView_Harmonics.Items.Item(H1.Order).SubItems(6).Text = _
                                              H1.AmagElement.ToString
                                     End If
                                 End If
                                 If Not H1.Aphase = Nothing Then
                                     If IsNumeric(H1.Aphase) Then
-                                        If Not ListView_Harmonics.Items.Item(H1.Order.ToString).SubItems(7).Text = _
+                                        If Not ListView_Harmonics.Items.Item(H1.Order).SubItems(7).Text = _
                                                Format(Double.Parse(H1.Aphase), "##0.###") Then
-                                            ListView_Harmonics.Items.Item(H1.Order.ToString).SubItems(7).Text = _
+                                            ListView_Harmonics.Items.Item(H1.Order).SubItems(7).Text = _
                                                  Format(Double.Parse(H1.Aphase), "##0.###")
                                         End If
                                     End If
                                 End If
                                 If Not H1.AphaseElement = Nothing Then
-                                    If Not ListView_Harmonics.Items.Item(H1.Order.ToString).SubItems(8).Text = _
+                                    If Not ListView_Harmonics.Items.Item(H1.Order).SubItems(8).Text = _
                                            H1.AphaseElement.ToString Then
-                                        ListView_Harmonics.Items.Item(H1.Order.ToString).SubItems(8).Text = _
+                                        ListView_Harmonics.Items.Item(H1.Order).SubItems(8).Text = _
                                              H1.AphaseElement.ToString
                                     End If
                                 End If
                                 If Not H1.Wmag = Nothing Then
                                     If IsNumeric(H1.Wmag) Then
-                                        If Not ListView_Harmonics.Items.Item(H1.Order.ToString).SubItems(9).Text = _
+                                        If Not ListView_Harmonics.Items.Item(H1.Order).SubItems(9).Text = _
                                                Format(Double.Parse(H1.Wmag), "##0.###") Then
-                                            ListView_Harmonics.Items.Item(H1.Order.ToString).SubItems(9).Text = _
+                                            ListView_Harmonics.Items.Item(H1.Order).SubItems(9).Text = _
                                                  Format(Double.Parse(H1.Wmag), "##0.###")
                                         End If
                                     End If
                                 End If
                                 If Not H1.WmagElement = Nothing Then
-                                    If Not ListView_Harmonics.Items.Item(H1.Order.ToString).SubItems(10).Text = _
+                                    If Not ListView_Harmonics.Items.Item(H1.Order).SubItems(10).Text = _
                                            H1.WmagElement.ToString Then
-                                        ListView_Harmonics.Items.Item(H1.Order.ToString).SubItems(10).Text = _
+                                        ListView_Harmonics.Items.Item(H1.Order).SubItems(10).Text = _
                                              H1.WmagElement.ToString
                                     End If
                                 End If

@@ -23,8 +23,8 @@ Public Class panel_InputWizard_OtherSettings
     ''' <summary>
     ''' Written only by the ValueChanged handlers, so it stays 0 until a control value changes.
     ''' </summary>
-    Public Shared VoltageScaling As Double = 0D
-    Public Shared CurrentScaling As Double = 0D
+    Public Shared VoltageScaling As Double = 0
+    Public Shared CurrentScaling As Double = 0
 #Region "Frequency Source"
     Private Sub CmbBox_FrequencySource_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmbBox_FrequencySource.SelectedIndexChanged
         form_InputWizard.FrequencySource = CmbBox_FrequencySource.SelectedIndex
