@@ -3,7 +3,6 @@ Imports System.IO
 Imports System.Threading
 Imports NationalInstruments.VisaNS
 
-
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
