@@ -167,7 +167,7 @@ Partial Public Class MainForm
         Time = _now.ToString("HH-mm-ss")
     End Sub
 
-''' <summary>
+    ''' <summary>
     ''' Prints a bitmap through myPrintDocument, as the Print menu does after its dialog.
     ''' </summary>
     Friend Sub PrintBitmap(ByVal bmp As Bitmap)
